@@ -144,7 +144,7 @@ Public Class DBUtil
     ''' </summary>
     Public Shared Function GetXmlPath(ByVal sXmlFileName As String) As String
         Dim appPath As String = System.IO.Path.GetDirectoryName( _
-        System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        System.Reflection.Assembly.GetExecutingAssembly().Location)
 
         Return appPath & "\" & sXmlFileName & ".xml"
     End Function

@@ -513,9 +513,9 @@ Public Class MainForm
     End Sub
 
     Private Sub txtPlateNbr_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPlateNbr.KeyUp
-        txtValPlateNbr.Text = txtValPlateNbr.Text.Trim.ToUpper
-        txtValPlateNbr.SelectionStart = txtValPlateNbr.Text.Trim.Length
-        txtValPlateNbr.SelectionLength = 1
+        txtPlateNbr.Text = txtPlateNbr.Text.Trim.ToUpper
+        txtPlateNbr.SelectionStart = txtPlateNbr.Text.Trim.Length
+        txtPlateNbr.SelectionLength = 1
     End Sub
 
     ''' <summary>
@@ -555,8 +555,8 @@ Public Class MainForm
             Mainforms.ExpDateMonth = ddMonth.Text
             Mainforms.ExpDateYear = ddYear.Text
 
-            If Mainforms.PlateNbr <> txtValPlateNbr.Text.Trim Then
-                Mainforms.PlateNbr = txtValPlateNbr.Text.Trim.ToUpper
+            If Mainforms.PlateNbr <> txtPlateNbr.Text.Trim Then
+                Mainforms.PlateNbr = txtPlateNbr.Text.Trim.ToUpper
                 Mainforms.PlateStateID = ddPlateState.SelectedValue
                 Mainforms.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_CD")
                 Mainforms.PlateStateDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_DESC")
@@ -567,7 +567,7 @@ Public Class MainForm
                     Mainforms.FormNameToShow = "GenericViewer"
                 Else
                     Mainforms.FormNameToShow = "VehicleInfoEntry"
-                    MsgBox("No Permit found for plate: " & txtValPlateNbr.Text.Trim, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Plate Check")
+                    MsgBox("No Permit found for plate: " & txtPlateNbr.Text.Trim, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Plate Check")
                 End If
             Else
                 Mainforms.FormNameToShow = "VehicleInfoEntry"

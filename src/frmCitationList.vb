@@ -34,7 +34,7 @@ Public Class frmCitationList
     Private Sub LoadCitations()
 
         ' XMLData is looked up beside the running assembly.
-        Dim CurrentDirectory As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        Dim CurrentDirectory As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         Dim XMLDirectory As String = CurrentDirectory & "\XMLData"
         Dim CitationFiles() As String
         Dim CurrentFile As String

@@ -178,7 +178,7 @@ Public Class frmSyncScreen
 
         System.Windows.Forms.Application.DoEvents()
         ' The XMLData folder sits beside the executing assembly.
-        Dim sPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase) + "\XMLData"
+        Dim sPath As String = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) + "\XMLData"
         Dim files As String() = System.IO.Directory.GetFiles(sPath, "TICKET_*.xml")
         lblProgress.Text = String.Format("Found {0} citations to upload. Preparing....", files.Length)
         System.Windows.Forms.Application.DoEvents()

@@ -143,12 +143,12 @@ Namespace ZebraDevelopmentSDK
             If MsgBox("Did the citation print successfully? Click ""Yes"" to write a new citation or ""No"" to reprint the citation.", MsgBoxStyle.YesNo, "Printed Successfully?") = MsgBoxResult.Yes Then
                 DBUtil.ClearCitationInMemory(CitationInfo)
                 CitationInfo.CurrentCitationNbr = ""
-                CitationInfo.CallingFormName = "MainForm"
                 If CitationInfo.CallingFormName.Equals("CitationList") Then
                     CitationInfo.FormNameToShow = "CitationList"
                 Else
                     CitationInfo.FormNameToShow = "ValidatePlate"
                 End If
+                CitationInfo.CallingFormName = "MainForm"
                 Try
                     Me.Close()
                 Catch ex As Exception
