@@ -49,6 +49,7 @@ Public Class MainForm
     Private frmLogin As Login
     Private frmMainView As MainView
     Private dtDateStamp As DateTime
+    Private iActivations As Integer
     Private splashScreen As New _Raltanor_Splash
 
     Private Sub RALTANOR_Mobile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -67,6 +68,7 @@ Public Class MainForm
     ''' dialog was open takes effect here.
     ''' </summary>
     Private Sub MainForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        iActivations += 1
         Cursor.Current = Cursors.WaitCursor
         ToggleShowPanels()
 
@@ -85,6 +87,16 @@ Public Class MainForm
         End Try
 
         Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Windows raises Activated as an owned dialog closes; Mono does not, so when no activation
+    ''' came while the dialog was open, the routing it set is taken up here.
+    ''' </summary>
+    Private Sub ShowOwnedDialog(ByVal frmDialog As Form)
+        Dim iActivationsBefore As Integer = iActivations
+        frmDialog.ShowDialog()
+        If iActivations = iActivationsBefore Then MainForm_Activated(Me, EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -122,7 +134,7 @@ Public Class MainForm
                 frmLogin = New Login()
                 frmLogin.Text = Me.Text
                 frmLogin.Owner = Me
-                frmLogin.ShowDialog()
+                ShowOwnedDialog(frmLogin)
             Case "ValidatePlate"
                 ShowPanel("ValidatePlate")
             Case "PlateInfoEntry"
@@ -140,43 +152,43 @@ Public Class MainForm
                 Me.frmGenericViewer = New frmGenericViewer()
                 Me.frmGenericViewer.Text = Me.Text
                 Me.frmGenericViewer.Owner = Me
-                Me.frmGenericViewer.ShowDialog()
+                ShowOwnedDialog(Me.frmGenericViewer)
 
             Case "PrintCitation"
                 Dim frmPrintForm As New frmPrinterConnection
                 frmPrintForm.Text = Me.Text
                 frmPrintForm.Owner = Me
-                frmPrintForm.ShowDialog()
+                ShowOwnedDialog(frmPrintForm)
 
             Case "CitationList"
                 frmCitations = New frmCitationList()
                 frmCitations.Text = Me.Text
                 frmCitations.Owner = Me
-                frmCitations.ShowDialog()
+                ShowOwnedDialog(frmCitations)
 
             Case "SyncCitations"
                 frmSync = New frmSyncScreen()
                 frmSync.Text = Me.Text
                 frmSync.Owner = Me
-                frmSync.ShowDialog()
+                ShowOwnedDialog(frmSync)
 
             Case "UserPref"
                 frmOptions = New frmOptionsScreen()
                 frmOptions.Text = Me.Text
                 frmOptions.Owner = Me
-                frmOptions.ShowDialog()
+                ShowOwnedDialog(frmOptions)
 
             Case "About"
                 frmAbout = New frmAboutScreen()
                 frmAbout.Text = Me.Text
                 frmAbout.Owner = Me
-                frmAbout.ShowDialog()
+                ShowOwnedDialog(frmAbout)
             Case Else
                 If Mainforms.CallingFormName = "ReloadDropDowns" Then LoadDropDowns()
                 frmMainView = New MainView()
                 frmMainView.Text = Me.Text
                 frmMainView.Owner = Me
-                frmMainView.ShowDialog()
+                ShowOwnedDialog(frmMainView)
         End Select
     End Sub
 

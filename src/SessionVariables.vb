@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The one session object every form shares: navigation names, the logged-in user and the
-''' citation being written. Strings start as "" and numbers as 0.
+''' citation being written. Strings start as "" and numbers as 0. The IDs of list choices are
+''' kept as the lists hold them, as text, since a ComboBox finds its SelectedValue by Equals.
 ''' </summary>
 Public Class SessionVariables
     Private Shared _Singleton As SessionVariables
@@ -163,15 +164,15 @@ Public Class SessionVariables
     End Property
     Private _PlateNbr As String = ""
 
-    Public Property PlateStateID() As Integer
+    Public Property PlateStateID() As String
         Get
             Return _PlateStateID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _PlateStateID = Value
         End Set
     End Property
-    Private _PlateStateID As Integer
+    Private _PlateStateID As String = "0"
 
     Public Property PlateStateCode() As String
         Get
@@ -193,15 +194,15 @@ Public Class SessionVariables
     End Property
     Private _PlateStateDesc As String = ""
 
-    Public Property PlateTypeID() As Integer
+    Public Property PlateTypeID() As String
         Get
             Return _PlateTypeID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _PlateTypeID = Value
         End Set
     End Property
-    Private _PlateTypeID As Integer
+    Private _PlateTypeID As String = "0"
 
     Public Property PlateTypeCode() As String
         Get
@@ -243,15 +244,15 @@ Public Class SessionVariables
     End Property
     Private _ExpDateYear As String = ""
 
-    Public Property VehMakeID() As Integer
+    Public Property VehMakeID() As String
         Get
             Return _VehMakeID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VehMakeID = Value
         End Set
     End Property
-    Private _VehMakeID As Integer
+    Private _VehMakeID As String = "0"
 
     Public Property VehMakeCode() As String
         Get
@@ -273,15 +274,15 @@ Public Class SessionVariables
     End Property
     Private _VehMakeDesc As String = ""
 
-    Public Property VehModelID() As Integer
+    Public Property VehModelID() As String
         Get
             Return _VehModelID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VehModelID = Value
         End Set
     End Property
-    Private _VehModelID As Integer
+    Private _VehModelID As String = "0"
 
     Public Property VehModelCode() As String
         Get
@@ -303,15 +304,15 @@ Public Class SessionVariables
     End Property
     Private _VehModelDesc As String = ""
 
-    Public Property VehStyleID() As Integer
+    Public Property VehStyleID() As String
         Get
             Return _VehStyleID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VehStyleID = Value
         End Set
     End Property
-    Private _VehStyleID As Integer
+    Private _VehStyleID As String = "0"
 
     Public Property VehStyleCode() As String
         Get
@@ -333,15 +334,15 @@ Public Class SessionVariables
     End Property
     Private _VehStyleDesc As String = ""
 
-    Public Property VehColorID() As Integer
+    Public Property VehColorID() As String
         Get
             Return _VehColorID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VehColorID = Value
         End Set
     End Property
-    Private _VehColorID As Integer
+    Private _VehColorID As String = "0"
 
     Public Property VehColorCode() As String
         Get
@@ -363,15 +364,15 @@ Public Class SessionVariables
     End Property
     Private _VehColorDesc As String = ""
 
-    Public Property ViolationID() As Integer
+    Public Property ViolationID() As String
         Get
             Return _ViolationID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _ViolationID = Value
         End Set
     End Property
-    Private _ViolationID As Integer
+    Private _ViolationID As String = "0"
 
     Public Property ViolationDesc() As String
         Get
@@ -403,15 +404,15 @@ Public Class SessionVariables
     End Property
     Private _ViolationFeeDesc As String = ""
 
-    Public Property LocationID() As Integer
+    Public Property LocationID() As String
         Get
             Return _LocationID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _LocationID = Value
         End Set
     End Property
-    Private _LocationID As Integer
+    Private _LocationID As String = "0"
 
     Public Property LocationCode() As String
         Get

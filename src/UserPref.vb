@@ -7,15 +7,15 @@ Imports System.IO
 ''' XMLData\USER_PREF_&lt;LoginUserID&gt;.xml.
 ''' </summary>
 Public Class UserPref
-    Public Property PLATE_STATE_ID() As Integer
+    Public Property PLATE_STATE_ID() As String
         Get
             Return _PLATE_STATE_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _PLATE_STATE_ID = Value
         End Set
     End Property
-    Private _PLATE_STATE_ID As Integer
+    Private _PLATE_STATE_ID As String = "0"
 
     Public Property PLATE_STATE_DESC() As String
         Get
@@ -27,15 +27,15 @@ Public Class UserPref
     End Property
     Private _PLATE_STATE_DESC As String
 
-    Public Property PLATE_TYPE_ID() As Integer
+    Public Property PLATE_TYPE_ID() As String
         Get
             Return _PLATE_TYPE_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _PLATE_TYPE_ID = Value
         End Set
     End Property
-    Private _PLATE_TYPE_ID As Integer
+    Private _PLATE_TYPE_ID As String = "0"
 
     Public Property PLATE_TYPE_DESC() As String
         Get
@@ -57,15 +57,15 @@ Public Class UserPref
     End Property
     Private _PLATE_EXP_YEAR As String
 
-    Public Property VEH_STYLE_ID() As Integer
+    Public Property VEH_STYLE_ID() As String
         Get
             Return _VEH_STYLE_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VEH_STYLE_ID = Value
         End Set
     End Property
-    Private _VEH_STYLE_ID As Integer
+    Private _VEH_STYLE_ID As String = "0"
 
     Public Property VEH_STYLE_DESC() As String
         Get
@@ -77,15 +77,15 @@ Public Class UserPref
     End Property
     Private _VEH_STYLE_DESC As String
 
-    Public Property VIOLATION_ID() As Integer
+    Public Property VIOLATION_ID() As String
         Get
             Return _VIOLATION_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _VIOLATION_ID = Value
         End Set
     End Property
-    Private _VIOLATION_ID As Integer
+    Private _VIOLATION_ID As String = "0"
 
     Public Property VIOLATION_DESC() As String
         Get
@@ -97,15 +97,15 @@ Public Class UserPref
     End Property
     Private _VIOLATION_DESC As String
 
-    Public Property LOCATION_ID() As Integer
+    Public Property LOCATION_ID() As String
         Get
             Return _LOCATION_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _LOCATION_ID = Value
         End Set
     End Property
-    Private _LOCATION_ID As Integer
+    Private _LOCATION_ID As String = "0"
 
     Public Property LOCATION_DESC() As String
         Get
@@ -117,15 +117,15 @@ Public Class UserPref
     End Property
     Private _LOCATION_DESC As String
 
-    Public Property COMMENT_ID() As Integer
+    Public Property COMMENT_ID() As String
         Get
             Return _COMMENT_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _COMMENT_ID = Value
         End Set
     End Property
-    Private _COMMENT_ID As Integer
+    Private _COMMENT_ID As String = "0"
 
     Public Property COMMENT_DESC() As String
         Get
@@ -137,15 +137,15 @@ Public Class UserPref
     End Property
     Private _COMMENT_DESC As String
 
-    Public Property PRINTER_ID() As Integer
+    Public Property PRINTER_ID() As String
         Get
             Return _PRINTER_ID
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As String)
             _PRINTER_ID = Value
         End Set
     End Property
-    Private _PRINTER_ID As Integer
+    Private _PRINTER_ID As String = "0"
 
     Public Property PRINTER_DESC() As String
         Get
@@ -183,7 +183,8 @@ Public Class UserPref
 
     ''' <summary>
     ''' When the file is missing, writes a default UserPref and returns it. String properties
-    ''' still Nothing are left out of that XML, as Device does.
+    ''' still Nothing are left out of that XML, as Device does; the IDs of list choices are text,
+    ''' as the lists hold them, and start as "0".
     ''' </summary>
     Public Shared Function GetUserPref() As UserPref
         Dim sXmlFile As String = XmlFileName()

@@ -122,7 +122,7 @@ Namespace ZebraDevelopmentSDK
                 Return CInt(ddPrinter.SelectedValue)
             End Get
             Set(ByVal Value As Integer)
-                ddPrinter.SelectedValue = Value
+                ddPrinter.SelectedValue = CStr(Value)
                 BluetoothMacAddress = DBUtil.GetFieldValue(DBUtil.GetXmlPath(DBUtil.XML_LU_ZEBRA_PRINTER), "CODE_ID", CStr(Value), "PRINTER_MAC_ADDRESS")
             End Set
         End Property
