@@ -1,0 +1,29 @@
+Public Class DBUtilTests
+
+    <Fact>
+    Public Sub GenerateCitationNbrCountsOnFromTheDeviceRow()
+        LayOutDevice(True)
+        Dim sYear As String = Now.Year.ToString.Substring(2, 2)
+
+        Assert.Equal(sYear & "07H300001", DBUtil.GenerateCitationNbr())
+        Assert.Equal(sYear & "07H300002", DBUtil.GenerateCitationNbr())
+        Assert.Equal(2, Device.GetDevice().LAST_TICKET_NBR_SYNC)
+    End Sub
+
+    <Fact>
+    Public Sub GenerateCitationNbrWithoutDeviceRowIsAnError()
+        LayOutDevice(False)
+        Assert.Equal("***Error***", DBUtil.GenerateCitationNbr())
+    End Sub
+
+    <Fact>
+    Public Sub GetFieldValueMatchesCompoundKeyAndReturnsEmptyOtherwise()
+        LayOutDevice(True)
+        Dim sPermits As String = DBUtil.GetXmlPath(DBUtil.XML_HH_PLATES_WITH_PERMITS_TB)
+
+        Assert.Equal("RES", DBUtil.GetFieldValue(sPermits, "VEH_PLATE_STATE~VEH_PLATE_NBR", "MI~PERMIT1", "CODE_CD"))
+        Assert.Equal("", DBUtil.GetFieldValue(sPermits, "VEH_PLATE_STATE~VEH_PLATE_NBR", "OH~PERMIT1", "CODE_CD"))
+        ' Two permits of agency 07 share the state, so that key is not unique.
+        Assert.Equal("", DBUtil.GetFieldValue(sPermits, "AGENCY_CD", "07", "CODE_CD"))
+    End Sub
+End Class
