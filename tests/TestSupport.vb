@@ -62,6 +62,32 @@ Public Module TestSupport
         End Try
     End Sub
 
+    Public Function Field(Of T)(ByVal target As Object, ByVal sName As String) As T
+        Return CType(target.GetType().GetField(sName, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target), T)
+    End Function
+
+    Public Sub SavePrinter(ByVal sPrinterId As String)
+        Dim objUserPref As UserPref = UserPref.GetUserPref()
+        objUserPref.PRINTER_ID = sPrinterId
+        UserPref.SaveUserPref(objUserPref)
+    End Sub
+
+    ''' <summary>
+    ''' Writes a citation up to review through MainForm, saves it as Save/Print does and clears it.
+    ''' </summary>
+    Public Function SaveCitation(ByVal f As MainForm, ByVal sPlate As String) As String
+        CitationTests.WriteUpToReview(f, sPlate)
+        Dim sCitationNbr As String = SessionVariables.GetSingleton.CurrentCitationNbr
+        Assert.Equal("", f.GetType.GetMethod("SaveCitation", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, New Object() {Now}))
+        DBUtil.ClearCitationInMemory(SessionVariables.GetSingleton)
+        Return sCitationNbr
+    End Function
+
+    Public Function PrinterOutput(ByVal sMacAddress As String) As String
+        Dim sFile As String = Path.Combine(PrinterDir, sMacAddress.Replace(":", "") & ".prn")
+        Return If(File.Exists(sFile), File.ReadAllText(sFile), "")
+    End Function
+
     Public Function TicketPath(ByVal sCitationNbr As String) As String
         Return Path.Combine(XmlDir, "TICKET_" & sCitationNbr & ".xml")
     End Function
@@ -69,7 +95,8 @@ End Module
 
 ''' <summary>
 ''' While a test runs, each message box that opens is answered in turn (OK or Yes once the given
-''' answers run out) and its text kept; each other dialog is handed to the given action.
+''' answers run out) and its text kept; each other open dialog is handed to the given action at
+''' every tick, till it closes.
 ''' </summary>
 Public Class UserAtScreen
     Implements IDisposable
@@ -77,7 +104,6 @@ Public Class UserAtScreen
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly _Answers As Queue(Of DialogResult)
     Private ReadOnly _OnDialog As Action(Of Form)
-    Private ReadOnly _Seen As New HashSet(Of Form)
     Private WithEvents _Timer As New Timer With {.Interval = 100}
 
     Public Sub New(Optional ByVal onDialog As Action(Of Form) = Nothing, Optional ByVal answers() As DialogResult = Nothing)
@@ -91,7 +117,7 @@ Public Class UserAtScreen
             If frm.GetType.Name = "MessageBoxForm" Then
                 Messages.Add(frm.Text & ": " & CStr(frm.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm)))
                 frm.DialogResult = If(_Answers.Count > 0, _Answers.Dequeue, If(frm.Text.EndsWith("?"), DialogResult.Yes, DialogResult.OK))
-            ElseIf frm.Modal AndAlso _OnDialog IsNot Nothing AndAlso _Seen.Add(frm) Then
+            ElseIf frm.Modal AndAlso _OnDialog IsNot Nothing Then
                 _OnDialog(frm)
             End If
         Next
