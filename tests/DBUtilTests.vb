@@ -26,4 +26,23 @@ Public Class DBUtilTests
         ' Two permits of agency 07 share the state, so that key is not unique.
         Assert.Equal("", DBUtil.GetFieldValue(sPermits, "AGENCY_CD", "07", "CODE_CD"))
     End Sub
+
+    <Fact>
+    Public Sub LoadCitationInMemoryReadsASavedTicketBackAndReportsAMissingOne()
+        Dim session As SessionVariables = LayOutDevice(True)
+        Dim sCitationNbr As String
+        Using f As New MainForm, user As New UserAtScreen
+            sCitationNbr = SaveCitation(f, "ABC123")
+        End Using
+
+        Assert.Equal("Success", DBUtil.LoadCitationInMemory(session, sCitationNbr))
+        Assert.Equal(sCitationNbr, session.CurrentCitationNbr)
+        Assert.Equal("ABC123", session.PlateNbr)
+        Assert.Equal("FOCUS", session.VehModelDesc)
+        Assert.Equal(25, session.ViolationFee)
+        Assert.Equal("$35 AFTER 14 DAYS", session.ViolationFeeDesc)
+        Assert.Equal(11, session.CitationUserID)
+
+        Assert.StartsWith("Error: ", DBUtil.LoadCitationInMemory(session, "0000"))
+    End Sub
 End Class
