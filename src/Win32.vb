@@ -10,5 +10,5 @@ Public Class Win32
     ''' <summary>
     ''' Registers the program to run when the event happens; None clears its registrations.
     ''' </summary>
-    Public Declare Unicode Function CeRunAppAtEvent Lib "coredll.dll" (ByVal AppName As String, ByVal WhichEvent As NotificationEvent) As Boolean
+    Public Declare Unicode Function CeRunAppAtEvent Lib "coredll.dll" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPWStr)> ByVal AppName As String, ByVal WhichEvent As NotificationEvent) As Boolean
 End Class
