@@ -23,7 +23,7 @@ Public Class DBUtilTests
 
         Assert.Equal("RES", DBUtil.GetFieldValue(sPermits, "VEH_PLATE_STATE~VEH_PLATE_NBR", "MI~PERMIT1", "CODE_CD"))
         Assert.Equal("", DBUtil.GetFieldValue(sPermits, "VEH_PLATE_STATE~VEH_PLATE_NBR", "OH~PERMIT1", "CODE_CD"))
-        ' Two permits of agency 07 share the state, so that key is not unique.
+        ' Two permits belong to agency 07, so AGENCY_CD is no key: setting it fails and gives "".
         Assert.Equal("", DBUtil.GetFieldValue(sPermits, "AGENCY_CD", "07", "CODE_CD"))
     End Sub
 
