@@ -326,6 +326,9 @@ Public Class DBUtil
             .PrivateCommentsDesc = ""
             .PublicCommentsDesc = ""
 
+            .PermitID = 0
+            .PermitDesc = ""
+
             .CurrentCitationNbr = ""
         End With
 

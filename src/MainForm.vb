@@ -96,6 +96,7 @@ Public Class MainForm
     Private Sub ShowOwnedDialog(ByVal frmDialog As Form)
         Dim iActivationsBefore As Integer = iActivations
         frmDialog.ShowDialog()
+        frmDialog.Dispose()
         If iActivations = iActivationsBefore Then MainForm_Activated(Me, EventArgs.Empty)
     End Sub
 

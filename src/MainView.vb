@@ -12,6 +12,13 @@ Public Class MainView
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' With nobody logged in (a Log Out elsewhere names the main view), the login dialog is next.
+    ''' </summary>
+    Private Sub MainView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If MainViewInfo.LoginUserID = 0 Then ShowNext(DBUtil.SCREEN_LOGIN)
+    End Sub
+
     Private Sub btnNewCitation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewCitation.Click
         ShowNext(DBUtil.SCREEN_VALIDATE_PLATE)
     End Sub

@@ -81,6 +81,10 @@ Public Class CitationTests
             Assert.Equal("PlateInfoEntry", session.FormNameToShow)
             Assert.Equal("RESIDENT PERMIT", session.PermitDesc)
             Assert.Equal("PERMIT1", f.txtPlateNbr.Text)
+
+            Run(f, "btnPrev2_Click")
+            WriteUpToReview(f, "ABC123")
+            Assert.Contains("Permit: None.", f.lstBoxReview.Items.Cast(Of Object).Select(Function(o) o.ToString))
         End Using
     End Sub
 

@@ -114,6 +114,12 @@ Public Class StartAndLoginTests
         End Using
         Assert.Equal("Login", session.FormNameToShow)
         Assert.Equal(0, session.LoginUserID)
+
+        session.FormNameToShow = "MainView"
+        Using frmMainView As New MainView, user As New UserAtScreen(Sub(dlg) dlg.Close())
+            frmMainView.ShowDialog()
+        End Using
+        Assert.Equal("Login", session.FormNameToShow)
     End Sub
 
     <Fact>
