@@ -49,9 +49,9 @@ Public Class DBUtil
 #Region "   XML Helper Functions"
 
     ''' <summary>
-    ''' Scans direct children of the root for an element with the given name. The match ignores
-    ''' case, and only the filter value is trimmed. Returns the upper-cased text of the named
-    ''' child element, or "" on no match or any error.
+    ''' Scans the rows under the root for one whose child of the filter name holds the value. The
+    ''' match ignores case, and only the filter value is trimmed. Returns the upper-cased text of
+    ''' that row's named child element, or "" on no match or any error.
     ''' </summary>
     Public Shared Function GetFieldValueOld(ByVal sXmlPath As String _
                         , ByVal sColumnFilterName As String _
@@ -71,7 +71,7 @@ Public Class DBUtil
             NodeList = doc.DocumentElement.ChildNodes
 
             For Each node In NodeList
-                If node.Name = sColumnFilterName AndAlso node.InnerText.ToUpper = sColumnFilterValue.Trim.ToUpper Then
+                If node.Item(sColumnFilterName) IsNot Nothing AndAlso node.Item(sColumnFilterName).InnerText.ToUpper = sColumnFilterValue.Trim.ToUpper Then
                     Return node.Item(sColumnNameToGet).InnerText.ToUpper
                 End If
             Next
@@ -230,9 +230,8 @@ Public Class DBUtil
     ''' caller never prints it. Any failure returns text starting with ***Error***.
     ''' </summary>
     Public Shared Function GenerateCitationNbr() As String
-        ' This object is built fresh and only the fields copied below are set. SaveDevice
-        ' rewrites the whole file from it, so other elements such as HH_UNIQUE_DEVICE_ID or
-        ' CREATED_BY are written with default values.
+        ' This object is built fresh, and SaveDevice rewrites the whole file from it, so every
+        ' field of the device row is copied below.
         Dim oDevice As New Device
         Try
             Dim sXMLPath As String = XML_HH_DEVICE_TB
@@ -254,6 +253,11 @@ Public Class DBUtil
             oDevice.ACTIVE_IND = CStr(ds.Tables(0).Rows(0)("ACTIVE_IND"))
             oDevice.LAST_TICKET_SYNC_DATE = CDate(ds.Tables(0).Rows(0)("LAST_TICKET_SYNC_DATE"))
             oDevice.LAST_LOOKUP_SYNC_DATE = CDate(ds.Tables(0).Rows(0)("LAST_LOOKUP_SYNC_DATE"))
+            oDevice.HH_UNIQUE_DEVICE_ID = CStr(ds.Tables(0).Rows(0)("HH_UNIQUE_DEVICE_ID"))
+            oDevice.CREATED_BY = CInt(ds.Tables(0).Rows(0)("CREATED_BY"))
+            oDevice.CREATED_DT = CDate(ds.Tables(0).Rows(0)("CREATED_DT"))
+            oDevice.UPDATED_BY = CInt(ds.Tables(0).Rows(0)("UPDATED_BY"))
+            oDevice.UPDATED_DT = CDate(ds.Tables(0).Rows(0)("UPDATED_DT"))
             Dim iLastTicketNbrSync As Integer = CInt(ds.Tables(0).Rows(0)("LAST_TICKET_NBR_SYNC"))
 
             oDevice.LAST_TICKET_NBR_SYNC = iLastTicketNbrSync + 1
@@ -339,9 +343,10 @@ Public Class DBUtil
     ''' </summary>
     Public Shared Function LoadCitationInMemory(ByRef CitationInfo As SessionVariables, ByVal sCitationNbr As String) As String
 
+        Dim xmlr As XmlTextReader = Nothing
         Try
             Dim path As String = GetXmlPath("XMLData\TICKET_" + sCitationNbr)
-            Dim xmlr As XmlTextReader = New XmlTextReader(path)
+            xmlr = New XmlTextReader(path)
             xmlr.WhitespaceHandling = WhitespaceHandling.None
 
             ' Assumes the file starts with an XML declaration followed by the root element.
@@ -428,7 +433,8 @@ Public Class DBUtil
         Catch ex As Exception
             Return "Error: " + ex.Message
         Finally
-
+            ' A file that fails to read is closed too, so it can still be rewritten or deleted.
+            If xmlr IsNot Nothing Then xmlr.Close()
         End Try
     End Function
 #End Region

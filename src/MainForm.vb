@@ -253,6 +253,8 @@ Public Class MainForm
                     txtPlateNbr.Text = ""
                     ddPlateState.SelectedIndex = -1
                     ddPlateState.SelectedValue = "0"
+                    ddPlateType.SelectedIndex = -1
+                    ddPlateType.SelectedValue = "0"
                     ddYear.SelectedIndex = -1
                     ddMonth.SelectedIndex = -1
                     ddMake.SelectedIndex = -1
@@ -604,8 +606,8 @@ Public Class MainForm
 
             If ddModel.SelectedIndex > -1 Then
                 Mainforms.VehModelID = ddModel.SelectedValue
-                Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL"), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
-                Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL"), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
+                Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
+                Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
             End If
         End If
 

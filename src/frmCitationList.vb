@@ -96,8 +96,8 @@ Public Class frmCitationList
 
     Private Sub lstCitations_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstCitations.SelectedIndexChanged
         ' Separator rows are plain strings, not GenericIDValueList, so they must be skipped before
-        ' the cast below.
-        If lstCitations.SelectedItem.ToString.StartsWith("-----") Then
+        ' the cast below, as must the change to no selection while the list is cleared.
+        If lstCitations.SelectedItem Is Nothing OrElse lstCitations.SelectedItem.ToString.StartsWith("-----") Then
             Exit Sub
         End If
 

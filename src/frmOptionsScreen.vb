@@ -214,6 +214,8 @@ Public Class frmOptionsScreen
             Else
                 objUserPref.RUN_ON_WAKEUP = 0
                 SetWakeupOff()
+                ' The next save with wake-up checked registers again.
+                LoginInfo.IsWakeupFeatureOn = 0
             End If
 
             If UserPref.SaveUserPref(objUserPref) = True Then

@@ -167,7 +167,7 @@ Public Class frmSyncScreen
 
     ''' <summary>
     ''' Sends each TICKET_*.xml file in XMLData one at a time. A file is deleted on success and
-    ''' renamed on failure.
+    ''' renamed when the server refuses it.
     ''' </summary>
     Private Sub CheckCitationsToUpload()
         Dim strDeviceId As String = Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000")
@@ -195,10 +195,16 @@ Public Class frmSyncScreen
             uploadTickets = New HandheldWebService.LookupInfo
 
             Dim MyDoc As New System.Xml.XmlDocument
-            MyDoc.Load(File)
-            ' The whole document is sent as one string.
-            uploadTickets = handheldService.UploadTicket(LoginValues.AgencyCode, strDeviceId, MyDoc.OuterXml, LoginValues.LoginUserName, _
-                LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Try
+                MyDoc.Load(File)
+                ' The whole document is sent as one string.
+                uploadTickets = handheldService.UploadTicket(LoginValues.AgencyCode, strDeviceId, MyDoc.OuterXml, LoginValues.LoginUserName, _
+                    LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Catch ex As Exception
+                ' A file that can't be read or sent stays as it is, for the next sync.
+                lstProgress.Items.Add("Error: " & ex.Message & ":::" & strNewRowId)
+                Continue For
+            End Try
 
             If uploadTickets.SuccessInd Then
                 ' The counter counts only successful uploads, and the summary reports it against
@@ -238,8 +244,8 @@ Public Class frmSyncScreen
 #Region "Downoad Lookup tables"
 
     ''' <summary>
-    ''' Asks the server which tables changed since the last sync date, downloads each of them, then
-    ''' has the server stamp the sync date and re-downloads the device row.
+    ''' Asks the server which tables changed since the last sync date, downloads each of them, then,
+    ''' when all came down, has the server stamp the sync date and re-downloads the device row.
     ''' </summary>
     Private Sub CheckLookupDataToSync()
         Dim strDeviceId As String = Registry.GetValue("HKEY_LOCAL_MACHINE\Ident", "Name", "0000")
@@ -249,7 +255,7 @@ Public Class frmSyncScreen
         Dim lastSyncDate, strSyncMonitorXmlFile, strAttr, fieldName, fieldValue, tablePk As String
         Dim dsSyncMonitor, dsSync As DataSet
         Dim srLookupData As System.IO.StringReader
-        Dim firstTimeSetup As Boolean
+        Dim firstTimeSetup, downloadFailed As Boolean
 
         firstTimeSetup = False
 
@@ -344,9 +350,15 @@ Public Class frmSyncScreen
                         strAttr = "CODE_CD"
                 End Select
 
-                ' The agency passed here comes from the monitor row, not from the session.
-                dLookupData = handheldService.DownloadTable(dr("AGENCY_CD").ToString.ToUpper, strDeviceId, dr("TABLE_NAME").ToString.ToUpper, _
-                                            strAttr, fieldName, fieldValue, tablePk, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                ' The agency passed here comes from the monitor row, not from the session. A call
+                ' that throws counts as a failed download of that table.
+                Try
+                    dLookupData = handheldService.DownloadTable(dr("AGENCY_CD").ToString.ToUpper, strDeviceId, dr("TABLE_NAME").ToString.ToUpper, _
+                                                strAttr, fieldName, fieldValue, tablePk, LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+                Catch ex As Exception
+                    dLookupData = New HandheldWebService.LookupInfo
+                    dLookupData.ErrorMsg = ex.Message
+                End Try
 
                 ' Each table file is replaced whole, not merged. A success with null data leaves
                 ' the existing file unchanged and logs nothing.
@@ -363,6 +375,7 @@ Public Class frmSyncScreen
 
                     lstProgress.Items.Add(dr("TABLE_NAME").ToString.ToUpper & " copy - Success.")
                 ElseIf Not dLookupData.SuccessInd Then
+                    downloadFailed = True
                     lstProgress.Items.Add("Error: " & dr("TABLE_NAME").ToString.ToUpper & " copy.")
                     MsgBox("There was an error downloading " & dr("TABLE_NAME").ToString.ToUpper & " >> " & _
                            dLookupData.ErrorMsg & vbCrLf & _
@@ -376,19 +389,30 @@ Public Class frmSyncScreen
             lstProgress.Items.Add("No data downloaded.")
             lstProgress.Items.Add("All lookup tables are up to date.")
         ElseIf syncInfo.SuccessInd = False Then
+            downloadFailed = True
             lblProgress.Text = "Error: Webservice call => " & syncInfo.ErrorMsg
             MsgBox("Error: " & syncInfo.ErrorMsg, MsgBoxStyle.Critical, "Webservice Call")
         End If
 
-        ' Reached after every monitor outcome, including a failed or empty call.
-        syncInfo = handheldService.UpdateSyncDate(LoginValues.AgencyCode, strDeviceId, "LAST_LOOKUP_SYNC_DATE", LoginValues.LoginUserName, LoginValues.LoginPassword)
-        If syncInfo.SuccessInd AndAlso Not syncInfo.LookupData Is Nothing Then
+        ' The sync date is stamped only when the monitor call and every table download
+        ' succeeded, so that a failed table is asked for again on the next sync.
+        If downloadFailed Then Return
+        Try
+            syncInfo = handheldService.UpdateSyncDate(LoginValues.AgencyCode, strDeviceId, "LAST_LOOKUP_SYNC_DATE", LoginValues.LoginUserName, LoginValues.LoginPassword)
+        Catch ex As Exception
+            syncInfo = New HandheldWebService.LookupInfo
+        End Try
+        If Not syncInfo.SuccessInd Then
             lstProgress.Items.Add("Error updating look up sync date.")
         Else
             ' The device row is downloaded last and written to HH_DEVICE_TB. Once this file
             ' exists, the next load hides the agency picker and skips first-time setup.
-            syncInfo = handheldService.DownloadTable(LoginValues.AgencyCode, strDeviceId, "HH_DEVICE_TB", _
-                                "ROW_ID", "DEVICE_CD", strDeviceId, "DEVICE_CD", LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Try
+                syncInfo = handheldService.DownloadTable(LoginValues.AgencyCode, strDeviceId, "HH_DEVICE_TB", _
+                                    "ROW_ID", "DEVICE_CD", strDeviceId, "DEVICE_CD", LoginValues.LoginUserName, LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
+            Catch ex As Exception
+                syncInfo = New HandheldWebService.LookupInfo
+            End Try
 
             If syncInfo.SuccessInd AndAlso Not syncInfo.LookupData Is Nothing Then
                 dsSync = New DataSet

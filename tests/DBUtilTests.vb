@@ -8,6 +8,8 @@ Public Class DBUtilTests
         Assert.Equal(sYear & "07H300001", DBUtil.GenerateCitationNbr())
         Assert.Equal(sYear & "07H300002", DBUtil.GenerateCitationNbr())
         Assert.Equal(2, Device.GetDevice().LAST_TICKET_NBR_SYNC)
+        Assert.Equal("-", Device.GetDevice().HH_UNIQUE_DEVICE_ID)
+        Assert.Equal(1, Device.GetDevice().CREATED_BY)
     End Sub
 
     <Fact>

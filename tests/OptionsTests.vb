@@ -45,6 +45,7 @@ Public Class OptionsTests
         Assert.Equal("0", objUserPref.PRINTER_ID)
         Assert.Equal("", objUserPref.VIOLATION_DESC)
         Assert.Equal(0, objUserPref.RUN_ON_WAKEUP)
+        Assert.Equal(0, session.IsWakeupFeatureOn)
     End Sub
 
     <Fact>

@@ -33,12 +33,16 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
-    ''' Agency 07's NOTES3 asks for the header: PrintTicket lays it out and puts the height it
-    ''' reached, the last bar's row and a 70-dot margin, in the label's first line.
+    ''' Agency 07's NOTES3, here without its last flag, asks for the header: PrintTicket lays it
+    ''' out and puts the height it reached, the last bar's row and a 70-dot margin, in the label's
+    ''' first line.
     ''' </summary>
     <Fact>
     Public Sub HeaderLabelGivesTheHeightItComputed()
         LayOutDevice(True)
+        Dim dsAgency As DataSet = DBUtil.ReadXmlToDataset(DBUtil.GetXmlPath(DBUtil.XML_HH_AGENCY_TB))
+        dsAgency.Tables(0).Rows(0)("NOTES3") = "~WITH HEADER"
+        dsAgency.WriteXml(DBUtil.GetXmlPath(DBUtil.XML_HH_AGENCY_TB))
         SavePrinter("1")
         Using f As New MainForm, user As New UserAtScreen
             CitationTests.WriteUpToReview(f, "ABC123")
@@ -57,6 +61,7 @@ Public Class PrintTests
     Public Sub LabelWithoutHeaderUsesTheFixedLayoutAndTheTestBanner()
         Dim session As SessionVariables = LayOutDevice(True)
         Dim dsAgency As DataSet = DBUtil.ReadXmlToDataset(DBUtil.GetXmlPath(DBUtil.XML_HH_AGENCY_TB))
+        dsAgency.Tables(0).Rows(1)("NOTES3") = "TEST TICKET"
         dsAgency.Tables(0).Rows(0).Delete()
         dsAgency.WriteXml(DBUtil.GetXmlPath(DBUtil.XML_HH_AGENCY_TB))
         session.AgencyCode = "12"
@@ -70,6 +75,17 @@ Public Class PrintTests
         Assert.StartsWith("! 0 200 200 1200 1", sLabel)
         Assert.Contains("T 7 0 0 650 TEST CITATION... PLEASE VOID...", sLabel)
         Assert.DoesNotContain("PARKING VIOLATION", sLabel)
+
+        ' Without NOTES3 the label is built from the streamed agency fields and no flags.
+        dsAgency.Tables(0).Columns.Remove("NOTES3")
+        dsAgency.WriteXml(DBUtil.GetXmlPath(DBUtil.XML_HH_AGENCY_TB))
+        File.Delete(Path.Combine(PrinterDir, PRINTER_1.Replace(":", "") & ".prn"))
+        Using f As New MainForm, user As New UserAtScreen
+            CitationTests.WriteUpToReview(f, "ABC123")
+            Run(f, "btnSaveAndPrint_Click")
+        End Using
+        Assert.StartsWith("! 0 200 200 1200 1", PrinterOutput(PRINTER_1))
+        Assert.EndsWith("PRINT" & vbCrLf, PrinterOutput(PRINTER_1))
     End Sub
 
     <Fact>

@@ -66,6 +66,26 @@ Public Class SyncTests
         Assert.EndsWith("00003", DBUtil.GenerateCitationNbr())
     End Sub
 
+    ''' <summary>
+    ''' A ticket that can't be read stays for the next sync; a table that fails to download leaves
+    ''' the sync date as it was, and the screen is usable again.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedUploadOrDownloadKeepsTheTicketAndTheSyncDate()
+        LayOutDevice(True)
+        File.WriteAllText(TicketPath("BAD"), "<TICKET")
+        File.WriteAllText(Path.Combine(ServerDir, "COLOR_CODE.xml"), "<broken")
+        Using frmSync As New frmSyncScreen, user As New UserAtScreen
+            frmSync.Show()
+            Run(frmSync, "btnStartSync_Click")
+            Assert.Contains("Uploaded 0 of 1  citations.", frmSync.lstProgress.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.Contains("Error: COLOR_CODE copy.", frmSync.lstProgress.Items.Cast(Of Object).Select(Function(o) o.ToString))
+            Assert.True(frmSync.btnStartSync.Enabled)
+        End Using
+        Assert.True(File.Exists(TicketPath("BAD")))
+        Assert.Equal("2026-01-01T00:00:00", ServerTable("HH_DEVICE_TB").Rows(0)("LAST_LOOKUP_SYNC_DATE"))
+    End Sub
+
     <Fact>
     Public Sub UnknownUserOrDeviceIsRefused()
         Dim session As SessionVariables = LayOutDevice(True)

@@ -86,14 +86,18 @@ Namespace ZebraDevelopmentSDK
 			Dim printer As ZebraPrinter = getPrinter()
 
 			If printer IsNot Nothing Then
-				Dim printerLanguage__1 As PrinterLanguage = printer.GetPrinterControlLanguage()
-				Dim configLabel As Byte() = getConfigLabel(printerLanguage__1)
+                Try
+                    Dim printerLanguage__1 As PrinterLanguage = printer.GetPrinterControlLanguage()
+                    Dim configLabel As Byte() = getConfigLabel(printerLanguage__1)
 
-                getConnection.Write(configLabel)
-                Me.updateGuiFromWorkerThread("Sending Data To Printer", Color.CornflowerBlue)
+                    getConnection.Write(configLabel)
+                    Me.updateGuiFromWorkerThread("Sending Data To Printer", Color.CornflowerBlue)
 
-				' Sleep for 3 seconds...allow data to be sent to the printer..
-				Thread.Sleep(3000)
+                    ' Sleep for 3 seconds...allow data to be sent to the printer..
+                    Thread.Sleep(3000)
+                Catch ex As Exception
+                    Me.updateGuiFromWorkerThread(ex.Message, Color.Red)
+                End Try
 			End If
 
 
@@ -174,7 +178,7 @@ Namespace ZebraDevelopmentSDK
                     Dim agencyDesc2 As String = ""
                     Dim agencyAddr1 As String = ""
                     Dim agencyAddr2 As String = ""
-                    Dim NotesAgency() As String = {" ", " "}
+                    Dim NotesAgency() As String = {" ", " ", " "}
                     Dim payPlatform As String = ""
                     Dim zipUrl As String = ""
                     Try
@@ -187,12 +191,13 @@ Namespace ZebraDevelopmentSDK
                         ' NOTES3 holds "~"-separated flags. Position 0 is "TEST TICKET", 1 is
                         ' "WITH HEADER" and 2 is "COMMENTS". Only the whole string is trimmed and
                         ' upper-cased, so "test ticket~with header~comments" matches, but spaces
-                        ' around a "~" make that flag fail to match.
-                        NotesAgency = dsCitatn.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper.Split("~"c)
+                        ' around a "~" make that flag fail to match. Two "~" are appended, so a
+                        ' flag left out reads as empty.
+                        NotesAgency = (dsCitatn.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper & "~~").Split("~"c)
                         payPlatform = dsCitatn.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
                         zipUrl = dsCitatn.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
                     Catch ex As Exception
-                        ' This fallback never assigns NotesAgency, so it keeps its two-blank
+                        ' This fallback never assigns NotesAgency, so it keeps its three-blank
                         ' default and the header branch is not taken. GetAgencyInfo fields are
                         ' indexed 0 to 9. Index 4, ADDRESS_LINE_2, is not printed.
                         Dim tmpAgency As String = GetAgencyInfo()
@@ -326,7 +331,7 @@ Namespace ZebraDevelopmentSDK
             Dim agencyDesc2 As String = ""
             Dim agencyAddr1 As String = ""
             Dim agencyAddr2 As String = ""
-            Dim NotesAgency() As String = {" ", " "}
+            Dim NotesAgency() As String = {" ", " ", " "}
             Dim payPlatform As String = ""
             Dim zipUrl As String = ""
 
@@ -337,7 +342,7 @@ Namespace ZebraDevelopmentSDK
                 agencyDesc2 = dsData.Tables(0).Rows(0).Item("AGENCY_DESC_2").ToString
                 agencyAddr1 = dsData.Tables(0).Rows(0).Item("ADDRESS_LINE_1").ToString
                 agencyAddr2 = dsData.Tables(0).Rows(0).Item("CITY_NM").ToString & ", " & dsData.Tables(0).Rows(0).Item("STATE_CD").ToString & " " & dsData.Tables(0).Rows(0).Item("ZIP_CD").ToString
-                NotesAgency = dsData.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper.Split("~"c)
+                NotesAgency = (dsData.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper & "~~").Split("~"c)
                 payPlatform = dsData.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
                 zipUrl = dsData.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
             Catch ex As Exception
@@ -533,14 +538,17 @@ Namespace ZebraDevelopmentSDK
                 configLabel += "PRINT" + Chr(13) + Chr(10)
             Catch ex As Exception
                 MsgBox(ex.Message)
+                ' A partial label, without its header line or PRINT, is not sent.
+                configLabel = ""
             End Try
         End Sub
         ''' <summary>
         ''' Streams the agency XML and expects the elements after AGENCY_NAME in exactly this order.
         ''' ReadElementString throws on any other name, which is caught here, so the method returns
-        ''' "".
+        ''' ten empty fields.
         ''' </summary>
         Private Function GetAgencyInfo() As String
+            Dim reader As System.Xml.XmlTextReader = Nothing
             Try
                 Dim XMLFilePath As String = DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB")
 
@@ -557,7 +565,7 @@ Namespace ZebraDevelopmentSDK
                 Dim agencyZipUrl As String = ""
                 Dim ROWIDAttr As String
                 Dim bFoundAgency As Boolean
-                Dim reader As New System.Xml.XmlTextReader(XMLFilePath)
+                reader = New System.Xml.XmlTextReader(XMLFilePath)
                 reader.WhitespaceHandling = System.Xml.WhitespaceHandling.None
                 reader.Read()
                 reader.Read()
@@ -600,8 +608,9 @@ Namespace ZebraDevelopmentSDK
             Catch ex As Exception
                 Me.lblErrorMsg.Text = ex.Message
             Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
-            Return ""
+            Return "~~~~~~~~~"
 
         End Function 'GetAgencyInfo
 
