@@ -27,18 +27,12 @@ Public Class MainForm
 
         ' The first Activated after Load reads this name and opens the login dialog, so nothing
         ' can be entered before a user logs in.
-        Mainforms.FormNameToShow = "Login"
+        CitationInfoValues.FormNameToShow = "Login"
 
     End Sub
 
 #End Region
 
-    ''' <summary>
-    ''' Both fields come from SessionVariables.GetSingleton, and the code uses them as one store.
-    ''' Handlers set FormNameToShow through CitationInfoValues, and ToggleShowPanels then reads it
-    ''' through Mainforms. Giving either field its own instance would break navigation.
-    ''' </summary>
-    Private Mainforms As SessionVariables = SessionVariables.GetSingleton
     Private CitationInfoValues As SessionVariables = SessionVariables.GetSingleton
     Private dsUserPref As UserPref
     Private frmGenericViewer As frmGenericViewer
@@ -78,9 +72,9 @@ Public Class MainForm
             If dsUserPref.RUN_ON_WAKEUP > 0 Then
                 ' IsWakeupFeatureOn keeps registration to once per session instead of once per
                 ' activation.
-                If Mainforms.IsWakeupFeatureOn = 0 Then
+                If CitationInfoValues.IsWakeupFeatureOn = 0 Then
                     SetWakeupOn()
-                    Mainforms.IsWakeupFeatureOn = 1
+                    CitationInfoValues.IsWakeupFeatureOn = 1
                 End If
             End If
         Catch ex As Exception
@@ -124,14 +118,14 @@ Public Class MainForm
     Private Sub ToggleShowPanels()
         Cursor.Current = Cursors.Default
 
-        Select Case Mainforms.FormNameToShow
+        Select Case CitationInfoValues.FormNameToShow
             Case "CloseApp" 'this is used when pressing the 'x' on the right hand corner of the screen
                 Application.Exit()
             Case "Login"
                 ' "ReloadDropDowns" in CallingFormName rebinds every list before login. Clearing
                 ' CallingFormName afterwards makes the reload happen only once.
-                If Mainforms.CallingFormName = "ReloadDropDowns" Then LoadDropDowns()
-                Mainforms.CallingFormName = ""
+                If CitationInfoValues.CallingFormName = "ReloadDropDowns" Then LoadDropDowns()
+                CitationInfoValues.CallingFormName = ""
                 frmLogin = New Login()
                 frmLogin.Text = Me.Text
                 frmLogin.Owner = Me
@@ -185,7 +179,7 @@ Public Class MainForm
                 frmAbout.Owner = Me
                 ShowOwnedDialog(frmAbout)
             Case Else
-                If Mainforms.CallingFormName = "ReloadDropDowns" Then LoadDropDowns()
+                If CitationInfoValues.CallingFormName = "ReloadDropDowns" Then LoadDropDowns()
                 frmMainView = New MainView()
                 frmMainView.Text = Me.Text
                 frmMainView.Owner = Me
@@ -246,7 +240,7 @@ Public Class MainForm
                 ' An empty citation number means a new citation, so every entry control on every
                 ' panel is reset. While a citation number exists, returning to plate validation
                 ' keeps what was entered.
-                If Mainforms.CurrentCitationNbr = "" Then
+                If CitationInfoValues.CurrentCitationNbr = "" Then
                     txtValPlateNbr.Text = ""
                     ddValPlateState.SelectedIndex = -1
                     ddValPlateState.SelectedValue = "0"
@@ -294,13 +288,13 @@ Public Class MainForm
                 End Try
 
             Case "PlateInfo"
-                txtPlateNbr.Text = Mainforms.PlateNbr.ToUpper
-                If Mainforms.PlateStateID > 0 Then ddPlateState.SelectedValue = Mainforms.PlateStateID
+                txtPlateNbr.Text = CitationInfoValues.PlateNbr.ToUpper
+                If CitationInfoValues.PlateStateID > 0 Then ddPlateState.SelectedValue = CitationInfoValues.PlateStateID
 
                 ' The plate type code decides whether the session has a type, but the control is
                 ' set by PlateTypeID. Both must be stored together, as btnNext2 does.
-                If Mainforms.PlateTypeCode.Trim.Equals("") = False Then
-                    ddPlateType.SelectedValue = Mainforms.PlateTypeID
+                If CitationInfoValues.PlateTypeCode.Trim.Equals("") = False Then
+                    ddPlateType.SelectedValue = CitationInfoValues.PlateTypeID
                 Else
                     Dim ex2 As Exception
                     Try
@@ -309,9 +303,9 @@ Public Class MainForm
                     End Try
                 End If
 
-                If Mainforms.ExpDateMonth.Trim.Equals("") = False Then ddMonth.Text = Mainforms.ExpDateMonth
-                If Mainforms.ExpDateYear.Trim.Equals("") = False Then
-                    ddYear.Text = Mainforms.ExpDateYear
+                If CitationInfoValues.ExpDateMonth.Trim.Equals("") = False Then ddMonth.Text = CitationInfoValues.ExpDateMonth
+                If CitationInfoValues.ExpDateYear.Trim.Equals("") = False Then
+                    ddYear.Text = CitationInfoValues.ExpDateYear
                 Else
                     ' An empty preferred year leaves the year unchanged. Only an exception, such
                     ' as missing preferences, falls back to the current year.
@@ -326,23 +320,23 @@ Public Class MainForm
                 End If
 
             Case "VehicleInfo"
-                If Mainforms.VehMakeCode.Trim.Equals("") = False Then
-                    If Mainforms.VehMakeID > 0 Then
-                        ddMake.SelectedValue = Mainforms.VehMakeID
+                If CitationInfoValues.VehMakeCode.Trim.Equals("") = False Then
+                    If CitationInfoValues.VehMakeID > 0 Then
+                        ddMake.SelectedValue = CitationInfoValues.VehMakeID
                         ' The model list depends on the make and is bound from the table
                         ' VEHICLE_MODEL_ plus the make code. It must be rebound before a stored
                         ' model ID is selected, or the ID will not be in the list. BindDropdown
                         ' returns non-empty text only to report a problem, and that text replaces
                         ' the panel header.
-                        sValue = DBUtil.BindDropdown("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode, ddModel, "CODE_ID", "DESCRIPTION")
+                        sValue = DBUtil.BindDropdown("XMLData\VEHICLE_MODEL_" & CitationInfoValues.VehMakeCode, ddModel, "CODE_ID", "DESCRIPTION")
                         If sValue.Length > 0 Then lblVehicleInfoHdr.Text = sValue
 
-                        If Mainforms.VehModelID > 0 Then ddModel.SelectedValue = Mainforms.VehModelID
+                        If CitationInfoValues.VehModelID > 0 Then ddModel.SelectedValue = CitationInfoValues.VehModelID
                     End If
                 End If
-                If Mainforms.VehColorCode.Trim.Equals("") = False Then ddColor.SelectedValue = Mainforms.VehColorID
-                If Mainforms.VehStyleCode.Trim.Equals("") = False Then
-                    ddStyle.SelectedValue = Mainforms.VehStyleID
+                If CitationInfoValues.VehColorCode.Trim.Equals("") = False Then ddColor.SelectedValue = CitationInfoValues.VehColorID
+                If CitationInfoValues.VehStyleCode.Trim.Equals("") = False Then
+                    ddStyle.SelectedValue = CitationInfoValues.VehStyleID
                 Else
                     Dim ex4 As Exception
                     Try
@@ -352,10 +346,10 @@ Public Class MainForm
                 End If
 
             Case "Violation"
-                If Mainforms.ViolationID > 0 Then
-                    ddViolation.SelectedValue = Mainforms.ViolationID
-                    txtViolationFee.Text = Mainforms.ViolationFee
-                    txtViolationFeeDesc.Text = Mainforms.ViolationFeeDesc
+                If CitationInfoValues.ViolationID > 0 Then
+                    ddViolation.SelectedValue = CitationInfoValues.ViolationID
+                    txtViolationFee.Text = CitationInfoValues.ViolationFee
+                    txtViolationFeeDesc.Text = CitationInfoValues.ViolationFeeDesc
                 Else
                     Dim ex5 As Exception
                     Try
@@ -372,8 +366,8 @@ Public Class MainForm
                 txtViolationFee.Enabled = False
                 txtViolationFeeDesc.Enabled = False
             Case "LocationInfo"
-                If Mainforms.LocationID > 0 Then
-                    ddLocation.SelectedValue = Mainforms.LocationID
+                If CitationInfoValues.LocationID > 0 Then
+                    ddLocation.SelectedValue = CitationInfoValues.LocationID
                 Else
                     Dim ex6 As Exception
                     Try
@@ -382,17 +376,17 @@ Public Class MainForm
                     End Try
                 End If
 
-                txtMeterNbr.Text = Mainforms.LocationMeterNbr
+                txtMeterNbr.Text = CitationInfoValues.LocationMeterNbr
 
-                If Mainforms.LocationCommentsDesc.ToString.Trim.Length > 0 Then
-                    txtLocationComments.Text = Mainforms.LocationCommentsDesc
+                If CitationInfoValues.LocationCommentsDesc.ToString.Trim.Length > 0 Then
+                    txtLocationComments.Text = CitationInfoValues.LocationCommentsDesc
                 Else
                     Dim ex7 As Exception
                     Try
                         ' The preferred general note is used as a default only while no location
                         ' has been chosen yet. Once a location is stored, an empty comment stays
                         ' empty.
-                        If Mainforms.LocationID = 0 Then
+                        If CitationInfoValues.LocationID = 0 Then
                             txtLocationComments.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\GENERAL_NOTES"), "CODE_ID", dsUserPref.COMMENT_ID, "CODE_DESC")
                         End If
                     Catch ex7
@@ -449,19 +443,19 @@ Public Class MainForm
 
             ' The session gets the plate, state ID, code and description before PlateHasPermit
             ' runs, because the permit lookup reads PlateStateCode and PlateNbr from the session.
-            Mainforms.PlateNbr = txtValPlateNbr.Text.Trim()
-            Mainforms.PlateStateID = ddValPlateState.SelectedValue
-            Mainforms.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddValPlateState.SelectedValue, "CODE_CD")
-            Mainforms.PlateStateDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddValPlateState.SelectedValue, "CODE_DESC")
+            CitationInfoValues.PlateNbr = txtValPlateNbr.Text.Trim()
+            CitationInfoValues.PlateStateID = ddValPlateState.SelectedValue
+            CitationInfoValues.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddValPlateState.SelectedValue, "CODE_CD")
+            CitationInfoValues.PlateStateDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddValPlateState.SelectedValue, "CODE_DESC")
 
             ' A permit match opens the generic viewer first. RedirectToFormName tells it where to
             ' continue, so the officer sees the permit before plate entry.
             If PlateHasPermit() Then
-                Mainforms.CallingFormName = "ValidatePlate"
-                Mainforms.RedirectToFormName = "PlateInfoEntry"
-                Mainforms.FormNameToShow = "GenericViewer"
+                CitationInfoValues.CallingFormName = "ValidatePlate"
+                CitationInfoValues.RedirectToFormName = "PlateInfoEntry"
+                CitationInfoValues.FormNameToShow = "GenericViewer"
             Else
-                Mainforms.FormNameToShow = "PlateInfoEntry"
+                CitationInfoValues.FormNameToShow = "PlateInfoEntry"
                 Cursor.Current = Cursors.Default
             End If
 
@@ -493,11 +487,11 @@ Public Class MainForm
         Dim sPlate As String
 
         sTablePath = DBUtil.GetXmlPath("XMLData\HH_PLATES_WITH_PERMITS_TB")
-        sPlate = DBUtil.GetFieldValue(sTablePath, "VEH_PLATE_STATE~VEH_PLATE_NBR", Mainforms.PlateStateCode & "~" & Mainforms.PlateNbr, "CODE_ID")
+        sPlate = DBUtil.GetFieldValue(sTablePath, "VEH_PLATE_STATE~VEH_PLATE_NBR", CitationInfoValues.PlateStateCode & "~" & CitationInfoValues.PlateNbr, "CODE_ID")
 
         If sPlate.Length > 0 Then
             If CInt(sPlate) > 0 Then
-                Mainforms.GenericTableName = "HH_PLATES_WITH_PERMITS_TB"
+                CitationInfoValues.GenericTableName = "HH_PLATES_WITH_PERMITS_TB"
                 Return True
             Else
                 Return False
@@ -564,28 +558,28 @@ Public Class MainForm
         Else
             ' Plate type and expiry go to the session only after every required field passes.
             ' Going back from a later step therefore never stores a partial plate.
-            Mainforms.PlateTypeID = ddPlateType.SelectedValue
-            Mainforms.PlateTypeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PLATE_TYPE"), "CODE_ID", ddPlateType.SelectedValue, "CODE_CD")
-            Mainforms.PlateTypeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PLATE_TYPE"), "CODE_ID", ddPlateType.SelectedValue, "CODE_DESC")
-            Mainforms.ExpDateMonth = ddMonth.Text
-            Mainforms.ExpDateYear = ddYear.Text
+            CitationInfoValues.PlateTypeID = ddPlateType.SelectedValue
+            CitationInfoValues.PlateTypeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PLATE_TYPE"), "CODE_ID", ddPlateType.SelectedValue, "CODE_CD")
+            CitationInfoValues.PlateTypeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PLATE_TYPE"), "CODE_ID", ddPlateType.SelectedValue, "CODE_DESC")
+            CitationInfoValues.ExpDateMonth = ddMonth.Text
+            CitationInfoValues.ExpDateYear = ddYear.Text
 
-            If Mainforms.PlateNbr <> txtPlateNbr.Text.Trim Then
-                Mainforms.PlateNbr = txtPlateNbr.Text.Trim.ToUpper
-                Mainforms.PlateStateID = ddPlateState.SelectedValue
-                Mainforms.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_CD")
-                Mainforms.PlateStateDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_DESC")
+            If CitationInfoValues.PlateNbr <> txtPlateNbr.Text.Trim Then
+                CitationInfoValues.PlateNbr = txtPlateNbr.Text.Trim.ToUpper
+                CitationInfoValues.PlateStateID = ddPlateState.SelectedValue
+                CitationInfoValues.PlateStateCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_CD")
+                CitationInfoValues.PlateStateDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_ID", ddPlateState.SelectedValue, "CODE_DESC")
 
                 If PlateHasPermit() Then
-                    Mainforms.CallingFormName = "PlateInfoEntry"
-                    Mainforms.RedirectToFormName = "VehicleInfoEntry"
-                    Mainforms.FormNameToShow = "GenericViewer"
+                    CitationInfoValues.CallingFormName = "PlateInfoEntry"
+                    CitationInfoValues.RedirectToFormName = "VehicleInfoEntry"
+                    CitationInfoValues.FormNameToShow = "GenericViewer"
                 Else
-                    Mainforms.FormNameToShow = "VehicleInfoEntry"
+                    CitationInfoValues.FormNameToShow = "VehicleInfoEntry"
                     MsgBox("No Permit found for plate: " & txtPlateNbr.Text.Trim, MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Plate Check")
                 End If
             Else
-                Mainforms.FormNameToShow = "VehicleInfoEntry"
+                CitationInfoValues.FormNameToShow = "VehicleInfoEntry"
             End If
 
             ToggleShowPanels()
@@ -597,30 +591,30 @@ Public Class MainForm
     ''' the officer returns.
     ''' </summary>
     Private Sub btnPrev3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev3.Click
-        Mainforms.FormNameToShow = "PlateInfoEntry"
+        CitationInfoValues.FormNameToShow = "PlateInfoEntry"
 
         If ddMake.SelectedIndex > -1 Then
-            Mainforms.VehMakeID = ddMake.SelectedValue
-            Mainforms.VehMakeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_CD")
-            Mainforms.VehMakeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehMakeID = ddMake.SelectedValue
+            CitationInfoValues.VehMakeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehMakeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_DESC")
 
             If ddModel.SelectedIndex > -1 Then
-                Mainforms.VehModelID = ddModel.SelectedValue
-                Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
-                Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
+                CitationInfoValues.VehModelID = ddModel.SelectedValue
+                CitationInfoValues.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & CitationInfoValues.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
+                CitationInfoValues.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & CitationInfoValues.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
             End If
         End If
 
         If ddColor.SelectedIndex > -1 Then
-            Mainforms.VehColorID = ddColor.SelectedValue
-            Mainforms.VehColorCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_CD")
-            Mainforms.VehColorDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehColorID = ddColor.SelectedValue
+            CitationInfoValues.VehColorCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehColorDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_DESC")
         End If
 
         If ddStyle.SelectedIndex > -1 Then
-            Mainforms.VehStyleID = ddStyle.SelectedValue
-            Mainforms.VehStyleCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_CD")
-            Mainforms.VehStyleDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehStyleID = ddStyle.SelectedValue
+            CitationInfoValues.VehStyleCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehStyleDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_DESC")
         End If
 
         ToggleShowPanels()
@@ -640,25 +634,25 @@ Public Class MainForm
             MsgBox("Veh. style is required.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Required Field")
             ddStyle.Focus()
         Else
-            Mainforms.VehMakeID = ddMake.SelectedValue
-            Mainforms.VehMakeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_CD")
-            Mainforms.VehMakeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehMakeID = ddMake.SelectedValue
+            CitationInfoValues.VehMakeCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehMakeDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MAKE"), "CODE_ID", ddMake.SelectedValue, "CODE_DESC")
 
-            Mainforms.VehModelID = ddModel.SelectedValue
+            CitationInfoValues.VehModelID = ddModel.SelectedValue
             ' The model code and description are looked up in the make-specific table. For that
             ' reason VehMakeCode must be set above before these two lookups.
-            Mainforms.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
-            Mainforms.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & Mainforms.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehModelCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & CitationInfoValues.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehModelDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_MODEL_" & CitationInfoValues.VehMakeCode), "CODE_ID", ddModel.SelectedValue, "CODE_DESC")
 
-            Mainforms.VehColorID = ddColor.SelectedValue
-            Mainforms.VehColorCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_CD")
-            Mainforms.VehColorDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehColorID = ddColor.SelectedValue
+            CitationInfoValues.VehColorCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehColorDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\COLOR_CODE"), "CODE_ID", ddColor.SelectedValue, "CODE_DESC")
 
-            Mainforms.VehStyleID = ddStyle.SelectedValue
-            Mainforms.VehStyleCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_CD")
-            Mainforms.VehStyleDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_DESC")
+            CitationInfoValues.VehStyleID = ddStyle.SelectedValue
+            CitationInfoValues.VehStyleCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_CD")
+            CitationInfoValues.VehStyleDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\VEHICLE_STYLE"), "CODE_ID", ddStyle.SelectedValue, "CODE_DESC")
 
-            Mainforms.FormNameToShow = "ViolationInfoEntry"
+            CitationInfoValues.FormNameToShow = "ViolationInfoEntry"
 
             ToggleShowPanels()
         End If
@@ -678,15 +672,15 @@ Public Class MainForm
 
     Private Sub btnPrev4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev4.Click
         If ddViolation.SelectedIndex > -1 Then
-            Mainforms.ViolationID = ddViolation.SelectedValue
-            Mainforms.ViolationDesc = ddViolation.Text
+            CitationInfoValues.ViolationID = ddViolation.SelectedValue
+            CitationInfoValues.ViolationDesc = ddViolation.Text
         End If
         ' Only non-empty values are stored when going back, so an empty box does not wipe a fee
         ' already in the session.
-        If txtViolationFee.Text.Trim.Length > 0 Then Mainforms.ViolationFee = txtViolationFee.Text.Trim
-        If txtViolationFeeDesc.Text.Trim.Length > 0 Then Mainforms.ViolationFeeDesc = txtViolationFeeDesc.Text.Trim
+        If txtViolationFee.Text.Trim.Length > 0 Then CitationInfoValues.ViolationFee = txtViolationFee.Text.Trim
+        If txtViolationFeeDesc.Text.Trim.Length > 0 Then CitationInfoValues.ViolationFeeDesc = txtViolationFeeDesc.Text.Trim
 
-        Mainforms.FormNameToShow = "VehicleInfoEntry"
+        CitationInfoValues.FormNameToShow = "VehicleInfoEntry"
         ToggleShowPanels()
     End Sub
 
@@ -701,11 +695,11 @@ Public Class MainForm
             MsgBox("Fee amt. is invalid.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Required Field")
             txtViolationFee.Focus()
         Else
-            Mainforms.ViolationID = ddViolation.SelectedValue
-            Mainforms.ViolationDesc = ddViolation.Text
-            Mainforms.ViolationFee = txtViolationFee.Text.Trim
-            Mainforms.ViolationFeeDesc = txtViolationFeeDesc.Text.Trim
-            Mainforms.FormNameToShow = "LocationInfoEntry"
+            CitationInfoValues.ViolationID = ddViolation.SelectedValue
+            CitationInfoValues.ViolationDesc = ddViolation.Text
+            CitationInfoValues.ViolationFee = txtViolationFee.Text.Trim
+            CitationInfoValues.ViolationFeeDesc = txtViolationFeeDesc.Text.Trim
+            CitationInfoValues.FormNameToShow = "LocationInfoEntry"
 
             ToggleShowPanels()
         End If
@@ -724,17 +718,17 @@ Public Class MainForm
 
     Private Sub btnPrev5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrev5.Click
         If ddLocation.SelectedIndex > -1 Then
-            Mainforms.LocationID = ddLocation.SelectedValue
-            Mainforms.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
-            Mainforms.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
+            CitationInfoValues.LocationID = ddLocation.SelectedValue
+            CitationInfoValues.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
+            CitationInfoValues.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
         End If
 
         ' As in the other Prev handlers, blank boxes do not overwrite stored meter or comment
         ' values.
-        If txtMeterNbr.Text.Trim.Length > 0 Then Mainforms.LocationMeterNbr = txtMeterNbr.Text.Trim
-        If txtLocationComments.Text.Trim.Length > 0 Then Mainforms.LocationCommentsDesc = txtLocationComments.Text.Trim
+        If txtMeterNbr.Text.Trim.Length > 0 Then CitationInfoValues.LocationMeterNbr = txtMeterNbr.Text.Trim
+        If txtLocationComments.Text.Trim.Length > 0 Then CitationInfoValues.LocationCommentsDesc = txtLocationComments.Text.Trim
 
-        Mainforms.FormNameToShow = "ViolationInfoEntry"
+        CitationInfoValues.FormNameToShow = "ViolationInfoEntry"
         ToggleShowPanels()
     End Sub
 
@@ -743,12 +737,12 @@ Public Class MainForm
             MsgBox("Location is required.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Required Field")
             ddLocation.Focus()
         Else
-            Mainforms.LocationID = ddLocation.SelectedValue
-            Mainforms.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
-            Mainforms.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
-            Mainforms.LocationMeterNbr = txtMeterNbr.Text.Trim
-            Mainforms.LocationCommentsDesc = txtLocationComments.Text.Trim
-            Mainforms.FormNameToShow = "CitationReview"
+            CitationInfoValues.LocationID = ddLocation.SelectedValue
+            CitationInfoValues.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
+            CitationInfoValues.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
+            CitationInfoValues.LocationMeterNbr = txtMeterNbr.Text.Trim
+            CitationInfoValues.LocationCommentsDesc = txtLocationComments.Text.Trim
+            CitationInfoValues.FormNameToShow = "CitationReview"
             ToggleShowPanels()
         End If
     End Sub
@@ -759,18 +753,18 @@ Public Class MainForm
     ''' </summary>
     Private Sub lnkLabelCommentsLookup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkLabelCommentsLookup.Click
         If ddLocation.SelectedIndex > -1 Then
-            Mainforms.LocationID = ddLocation.SelectedValue
-            Mainforms.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
-            Mainforms.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
+            CitationInfoValues.LocationID = ddLocation.SelectedValue
+            CitationInfoValues.LocationCode = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_CD")
+            CitationInfoValues.LocationDesc = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\PARKING_LOCATION"), "CODE_ID", ddLocation.SelectedValue, "CODE_DESC")
         End If
 
-        If txtMeterNbr.Text.Trim.Length > 0 Then Mainforms.LocationMeterNbr = txtMeterNbr.Text.Trim
-        If txtLocationComments.Text.Trim.Length > 0 Then Mainforms.LocationCommentsDesc = txtLocationComments.Text.Trim
+        If txtMeterNbr.Text.Trim.Length > 0 Then CitationInfoValues.LocationMeterNbr = txtMeterNbr.Text.Trim
+        If txtLocationComments.Text.Trim.Length > 0 Then CitationInfoValues.LocationCommentsDesc = txtLocationComments.Text.Trim
 
-        Mainforms.GenericTableName = "GENERAL_NOTES"
-        Mainforms.CallingFormName = "LocationInfoEntry"
-        Mainforms.RedirectToFormName = "LocationInfoEntry"
-        Mainforms.FormNameToShow = "GenericViewer"
+        CitationInfoValues.GenericTableName = "GENERAL_NOTES"
+        CitationInfoValues.CallingFormName = "LocationInfoEntry"
+        CitationInfoValues.RedirectToFormName = "LocationInfoEntry"
+        CitationInfoValues.FormNameToShow = "GenericViewer"
         ToggleShowPanels()
     End Sub
 
@@ -940,25 +934,25 @@ Public Class MainForm
     ''' Else, which opens the main view.
     ''' </summary>
     Private Sub mnuItmGoToMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmGoToMain.Click
-        Mainforms.FormNameToShow = "MainView"
+        CitationInfoValues.FormNameToShow = "MainView"
         Me.ToggleShowPanels()
     End Sub
 
     Private Sub mnuItmCitationList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmCitationList.Click
-        Mainforms.CallingFormName = "MainForm"
-        Mainforms.FormNameToShow = "CitationList"
+        CitationInfoValues.CallingFormName = "MainForm"
+        CitationInfoValues.FormNameToShow = "CitationList"
         Me.ToggleShowPanels()
     End Sub
 
     Private Sub mnuItmSync_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmSync.Click
-        Mainforms.CallingFormName = "MainForm"
-        Mainforms.FormNameToShow = "SyncCitations"
+        CitationInfoValues.CallingFormName = "MainForm"
+        CitationInfoValues.FormNameToShow = "SyncCitations"
         Me.ToggleShowPanels()
     End Sub
 
     Private Sub mnuItmOptionScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmOptionScreen.Click
-        Mainforms.CallingFormName = "MainForm"
-        Mainforms.FormNameToShow = "UserPref"
+        CitationInfoValues.CallingFormName = "MainForm"
+        CitationInfoValues.FormNameToShow = "UserPref"
         Me.ToggleShowPanels()
     End Sub
 
@@ -968,19 +962,19 @@ Public Class MainForm
     ''' </summary>
     Private Sub mnuItmLogOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmLogOut.Click
         If MsgBox("Are you sure you want to log out?", MsgBoxStyle.YesNo, "Log Out?") = MsgBoxResult.Yes Then
-            If Not Mainforms.PlateNbr.ToString.Trim.Equals("") Then
+            If Not CitationInfoValues.PlateNbr.ToString.Trim.Equals("") Then
                 If MsgBox("You are currently writing a citation. Unprinted citation will be lost. Continue Log Out?", MsgBoxStyle.YesNo, "Log Out?") = MsgBoxResult.No Then Exit Sub
             End If
-            Mainforms.LoginUserID = 0
-            Mainforms.CallingFormName = "MainForm"
-            Mainforms.FormNameToShow = "Login"
+            CitationInfoValues.LoginUserID = 0
+            CitationInfoValues.CallingFormName = "MainForm"
+            CitationInfoValues.FormNameToShow = "Login"
             Me.ToggleShowPanels()
         End If
     End Sub
 
     Private Sub mnItmMainMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnItmMainMenu.Click
-        Mainforms.CallingFormName = "MainForm"
-        Mainforms.FormNameToShow = "MainView"
+        CitationInfoValues.CallingFormName = "MainForm"
+        CitationInfoValues.FormNameToShow = "MainView"
         Me.ToggleShowPanels()
     End Sub
 
