@@ -269,7 +269,6 @@ Public Class MainForm
                     txtLocationComments.Text = ""
                 End If
 
-                Dim ex1 As Exception
                 Try
                     ' A saved preferred state wins. Otherwise the state whose CODE_DESC is
                     ' "Michigan" is chosen, but only when the list has items, since setting a
@@ -281,7 +280,7 @@ Public Class MainForm
                             ddValPlateState.SelectedValue = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_DESC", "Michigan", "CODE_ID")
                         End If
                     End If
-                Catch ex1 'if there are no user prefs
+                Catch ex As Exception 'if there are no user prefs
                     If ddValPlateState.Items.Count > 0 Then
                         ddValPlateState.SelectedValue = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\STATE_CODE"), "CODE_DESC", "Michigan", "CODE_ID")
                     End If
@@ -296,10 +295,9 @@ Public Class MainForm
                 If CitationInfoValues.PlateTypeCode.Trim.Equals("") = False Then
                     ddPlateType.SelectedValue = CitationInfoValues.PlateTypeID
                 Else
-                    Dim ex2 As Exception
                     Try
                         If dsUserPref.PLATE_TYPE_ID > 0 Then ddPlateType.SelectedValue = dsUserPref.PLATE_TYPE_ID
-                    Catch ex2
+                    Catch ex As Exception
                     End Try
                 End If
 
@@ -309,12 +307,11 @@ Public Class MainForm
                 Else
                     ' An empty preferred year leaves the year unchanged. Only an exception, such
                     ' as missing preferences, falls back to the current year.
-                    Dim ex3 As Exception
                     Try
                         If dsUserPref.PLATE_EXP_YEAR.Trim.Length > 0 Then
                             ddYear.Text = dsUserPref.PLATE_EXP_YEAR
                         End If
-                    Catch ex3
+                    Catch ex As Exception
                         ddYear.Text = Now.Year.ToString
                     End Try
                 End If
@@ -338,10 +335,9 @@ Public Class MainForm
                 If CitationInfoValues.VehStyleCode.Trim.Equals("") = False Then
                     ddStyle.SelectedValue = CitationInfoValues.VehStyleID
                 Else
-                    Dim ex4 As Exception
                     Try
                         If dsUserPref.VEH_STYLE_ID > 0 Then ddStyle.SelectedValue = dsUserPref.VEH_STYLE_ID
-                    Catch ex4
+                    Catch ex As Exception
                     End Try
                 End If
 
@@ -351,14 +347,13 @@ Public Class MainForm
                     txtViolationFee.Text = CitationInfoValues.ViolationFee
                     txtViolationFeeDesc.Text = CitationInfoValues.ViolationFeeDesc
                 Else
-                    Dim ex5 As Exception
                     Try
                         If dsUserPref.VIOLATION_ID > 0 Then
                             ddViolation.SelectedValue = dsUserPref.VIOLATION_ID
                             txtViolationFee.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_VIOLATION_TB"), "VIOLATION_ID", dsUserPref.VIOLATION_ID, "FEE_AMT")
                             txtViolationFeeDesc.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\HH_VIOLATION_TB"), "VIOLATION_ID", dsUserPref.VIOLATION_ID, "FEE_DESC")
                         End If
-                    Catch ex5
+                    Catch ex As Exception
                     End Try
                 End If
                 ' The fee fields are read-only to the officer. Their only sources are the stored
@@ -369,10 +364,9 @@ Public Class MainForm
                 If CitationInfoValues.LocationID > 0 Then
                     ddLocation.SelectedValue = CitationInfoValues.LocationID
                 Else
-                    Dim ex6 As Exception
                     Try
                         If dsUserPref.LOCATION_ID > 0 Then ddLocation.SelectedValue = dsUserPref.LOCATION_ID
-                    Catch ex6
+                    Catch ex As Exception
                     End Try
                 End If
 
@@ -381,7 +375,6 @@ Public Class MainForm
                 If CitationInfoValues.LocationCommentsDesc.ToString.Trim.Length > 0 Then
                     txtLocationComments.Text = CitationInfoValues.LocationCommentsDesc
                 Else
-                    Dim ex7 As Exception
                     Try
                         ' The preferred general note is used as a default only while no location
                         ' has been chosen yet. Once a location is stored, an empty comment stays
@@ -389,7 +382,7 @@ Public Class MainForm
                         If CitationInfoValues.LocationID = 0 Then
                             txtLocationComments.Text = DBUtil.GetFieldValue(DBUtil.GetXmlPath("XMLData\GENERAL_NOTES"), "CODE_ID", dsUserPref.COMMENT_ID, "CODE_DESC")
                         End If
-                    Catch ex7
+                    Catch ex As Exception
                     End Try
                 End If
 

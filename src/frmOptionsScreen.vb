@@ -26,7 +26,6 @@ Public Class frmOptionsScreen
         Dim Xmlpath As String
         Dim objUserPref As UserPref
         Dim sError As String
-        Dim ex As Exception
 
         Xmlpath = "XMLData\STATE_CODE"
         sError = DBUtil.BindDropdown(Xmlpath, ddPlateState, "CODE_ID", "DESCRIPTION")
@@ -94,7 +93,7 @@ Public Class frmOptionsScreen
                 chkRunAppOnWakeUp.Checked = False
             End If
 
-        Catch ex
+        Catch ex As Exception
         Finally
             objUserPref = Nothing
         End Try
