@@ -221,92 +221,92 @@ Namespace ZebraDevelopmentSDK
 
                     ' Header fields are offset 0, 200 by 200 dpi, a fixed 1200-dot label height
                     ' and 1 copy. Unlike PrintTicket, this layout uses fixed positions.
-                    configLabel = "! 0 200 200 1200 1" + Chr(13) + Chr(10)
+                    configLabel = "! 0 200 200 1200 1" + vbCrLf
 
                     If NotesAgency(1).Equals("WITH HEADER") Then
-                        configLabel += "CENTER" + Chr(13) + Chr(10)
-                        configLabel += ("T 5 0 0 10 " & "PARKING VIOLATION") + Chr(13) + Chr(10)
-                        configLabel += "LEFT" & Chr(13) & Chr(10)
-                        configLabel += "IL 22 35 446 35 17" + Chr(13) + Chr(10)
-                        configLabel += "CENTER" + Chr(13) + Chr(10)
-                        configLabel += ("T 5 1 0 60 " & agencyNm) + Chr(13) + Chr(10)
+                        configLabel += "CENTER" + vbCrLf
+                        configLabel += ("T 5 0 0 10 " & "PARKING VIOLATION") + vbCrLf
+                        configLabel += "LEFT" & vbCrLf
+                        configLabel += "IL 22 35 446 35 17" + vbCrLf
+                        configLabel += "CENTER" + vbCrLf
+                        configLabel += ("T 5 1 0 60 " & agencyNm) + vbCrLf
                         If agencyDesc1.Trim.Length > 0 Then
-                            configLabel += ("T 5 0 0 115 " & agencyDesc1) + Chr(13) + Chr(10)
+                            configLabel += ("T 5 0 0 115 " & agencyDesc1) + vbCrLf
                         End If
                         If agencyDesc2.Trim.Length > 0 Then
-                            configLabel += ("T 5 0 0 146 " & agencyDesc2) + Chr(13) + Chr(10)
+                            configLabel += ("T 5 0 0 146 " & agencyDesc2) + vbCrLf
                         End If
                         If agencyAddr1.Trim.Length > 0 Then
-                            configLabel += ("T 5 0 0 182 " & agencyAddr1) + Chr(13) + Chr(10)
+                            configLabel += ("T 5 0 0 182 " & agencyAddr1) + vbCrLf
                         End If
                         If agencyAddr2.Trim.Length > 0 Then
-                            configLabel += ("T 5 0 0 216 " & agencyAddr2) + Chr(13) + Chr(10)
+                            configLabel += ("T 5 0 0 216 " & agencyAddr2) + vbCrLf
                         End If
 
-                        configLabel += "LEFT" & Chr(13) & Chr(10)
-                        configLabel += "IL 22 242 446 242 17" + Chr(13) + Chr(10)
+                        configLabel += "LEFT" & vbCrLf
+                        configLabel += "IL 22 242 446 242 17" + vbCrLf
                     End If
 
-                    configLabel += "CENTER" + Chr(13) + Chr(10)
-                    configLabel += ("T 7 1 0 280 Citation # " & CitationInfo.CurrentCitationNbr.ToString) & Chr(13) & Chr(10)
-                    configLabel += "LEFT" & Chr(13) & Chr(10)
+                    configLabel += "CENTER" + vbCrLf
+                    configLabel += ("T 7 1 0 280 Citation # " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
+                    configLabel += "LEFT" & vbCrLf
                     ' The lines up to ENDML print as one multi-line block, 25 dots apart, starting
                     ' at the position given in the next T command.
-                    configLabel += "ML 25" & Chr(13) & Chr(10)
-                    configLabel += "T 7 0 39 340" & Chr(13) & Chr(10)
-                    configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & Chr(13) & Chr(10)
-                    configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & Chr(13) & Chr(10)
-                    configLabel += CitationInfo.LoginFullName.ToString & Chr(13) & Chr(10)
-                    configLabel += "Loc: " & CitationInfo.LocationDesc.ToString & Chr(13) & Chr(10)
-                    configLabel += "Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString & Chr(13) & Chr(10)
-                    If NotesAgency(2).Equals("COMMENTS") Then configLabel += "Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25) & Chr(13) & Chr(10)
-                    configLabel += "ENDML" & Chr(13) & Chr(10)
-                    configLabel += ("T 7 1 39 515 Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30)) & Chr(13) & Chr(10)
-                    configLabel += ("T 7 1 39 560 Fine Amount: $" & CitationInfo.ViolationFee.ToString) & Chr(13) & Chr(10)
+                    configLabel += "ML 25" & vbCrLf
+                    configLabel += "T 7 0 39 340" & vbCrLf
+                    configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & vbCrLf
+                    configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & vbCrLf
+                    configLabel += CitationInfo.LoginFullName.ToString & vbCrLf
+                    configLabel += "Loc: " & CitationInfo.LocationDesc.ToString & vbCrLf
+                    configLabel += "Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString & vbCrLf
+                    If NotesAgency(2).Equals("COMMENTS") Then configLabel += "Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25) & vbCrLf
+                    configLabel += "ENDML" & vbCrLf
+                    configLabel += ("T 7 1 39 515 Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30)) & vbCrLf
+                    configLabel += ("T 7 1 39 560 Fine Amount: $" & CitationInfo.ViolationFee.ToString) & vbCrLf
                     If CitationInfo.ViolationFeeDesc.ToString.Length > 0 Then
-                        configLabel += ("T 7 1 39 605 (" & CitationInfo.ViolationFeeDesc.ToString & ")") & Chr(13) & Chr(10)
+                        configLabel += ("T 7 1 39 605 (" & CitationInfo.ViolationFeeDesc.ToString & ")") & vbCrLf
                     End If
 
                     If NotesAgency(0).Equals("TEST TICKET") Then
-                        configLabel += "CENTER" & Chr(13) & Chr(10)
-                        configLabel += "T 7 0 0 650 TEST CITATION... PLEASE VOID..." & Chr(13) & Chr(10)
+                        configLabel += "CENTER" & vbCrLf
+                        configLabel += "T 7 0 0 650 TEST CITATION... PLEASE VOID..." & vbCrLf
                     End If
 
-                    configLabel += "T 0 2 2 665 -------------------------------------------------------" & Chr(13) & Chr(10)
+                    configLabel += "T 0 2 2 665 -------------------------------------------------------" & vbCrLf
 
-                    configLabel += "CENTER" & Chr(13) & Chr(10)
-                    configLabel += "T 7 0 0 685 Vehicle Information" & Chr(13) & Chr(10)
-                    configLabel += "LEFT" & Chr(13) & Chr(10)
-                    configLabel += "T 0 2 1 705 -------------------------------------------------------" & Chr(13) & Chr(10)
+                    configLabel += "CENTER" & vbCrLf
+                    configLabel += "T 7 0 0 685 Vehicle Information" & vbCrLf
+                    configLabel += "LEFT" & vbCrLf
+                    configLabel += "T 0 2 1 705 -------------------------------------------------------" & vbCrLf
 
-                    configLabel += "ML 25" & Chr(13) & Chr(10)
-                    configLabel += "T 7 0 39 725" & Chr(13) & Chr(10)
-                    configLabel += "Plate Info: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & Chr(13) & Chr(10)
-                    configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & Chr(13) & Chr(10)
-                    configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & Chr(13) & Chr(10)
-                    configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & Chr(13) & Chr(10)
-                    configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & Chr(13) & Chr(10)
-                    configLabel += "ENDML" & Chr(13) & Chr(10)
+                    configLabel += "ML 25" & vbCrLf
+                    configLabel += "T 7 0 39 725" & vbCrLf
+                    configLabel += "Plate Info: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & vbCrLf
+                    configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & vbCrLf
+                    configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & vbCrLf
+                    configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & vbCrLf
+                    configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & vbCrLf
+                    configLabel += "ENDML" & vbCrLf
 
-                    configLabel += "CENTER" & Chr(13) & Chr(10)
+                    configLabel += "CENTER" & vbCrLf
                     ' Code 128 barcode with narrow bar 1, ratio 1 and height 50, at x 10, y 865.
                     ' The number printed under it at 920 must stay clear of the bars.
-                    configLabel += ("BARCODE 128 1 1 50 10 865 " & CitationInfo.CurrentCitationNbr.ToString) & Chr(13) & Chr(10)
-                    configLabel += ("T 7 0 0 920 " & CitationInfo.CurrentCitationNbr.ToString) & Chr(13) & Chr(10)
+                    configLabel += ("BARCODE 128 1 1 50 10 865 " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
+                    configLabel += ("T 7 0 0 920 " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
 
                     If payPlatform.Equals("Y") Then
-                        configLabel += "ML 25" & Chr(13) & Chr(10)
-                        configLabel += "T 0 2 0 950" & Chr(13) & Chr(10)
-                        configLabel += "Online Payment Website: " & Chr(13) & Chr(10)
-                        configLabel += zipUrl & Chr(13) & Chr(10)
-                        configLabel += "ENDML" & Chr(13) & Chr(10)
-                        configLabel += "LEFT" & Chr(13) & Chr(10)
+                        configLabel += "ML 25" & vbCrLf
+                        configLabel += "T 0 2 0 950" & vbCrLf
+                        configLabel += "Online Payment Website: " & vbCrLf
+                        configLabel += zipUrl & vbCrLf
+                        configLabel += "ENDML" & vbCrLf
+                        configLabel += "LEFT" & vbCrLf
                     End If
 
                     If NotesAgency(1).Equals("WITH HEADER") Then
-                        configLabel += "IL 22 1020 446 1020 35" + Chr(13) + Chr(10)
+                        configLabel += "IL 22 1020 446 1020 35" + vbCrLf
                     End If
-                    configLabel += "PRINT" + Chr(13) + Chr(10)
+                    configLabel += "PRINT" + vbCrLf
                 End If
                 ' For a language that is neither ZPL nor CPCL, configLabel is still "" and an
                 ' empty byte array is returned.
@@ -361,19 +361,19 @@ Namespace ZebraDevelopmentSDK
                 '*************************************************
                 ' Header
                 yCor += 60
-                configLabel += "CENTER" & Chr(13) & Chr(10)
-                configLabel += ("T 5 0 0 10 " & "PARKING VIOLATION") & Chr(13) & Chr(10)
-                configLabel += "LEFT" & Chr(13) & Chr(10)
+                configLabel += "CENTER" & vbCrLf
+                configLabel += ("T 5 0 0 10 " & "PARKING VIOLATION") & vbCrLf
+                configLabel += "LEFT" & vbCrLf
                 ' Inverse line from (22,35) to (446,35), 17 dots thick, under the "PARKING
                 ' VIOLATION" title.
-                configLabel += "IL 22 35 446 35 17" + Chr(13) + Chr(10)
-                configLabel += "CENTER" & Chr(13) & Chr(10)
-                configLabel += "T 5 1 0 " & yCor.ToString & " " & agencyNm & Chr(13) & Chr(10)
+                configLabel += "IL 22 35 446 35 17" + vbCrLf
+                configLabel += "CENTER" & vbCrLf
+                configLabel += "T 5 1 0 " & yCor.ToString & " " & agencyNm & vbCrLf
                 '*************************************************
                 ' Other Header
                 If agencyDesc1.Trim.Length > 0 Then
                     yCor += 55
-                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyDesc1 & Chr(13) & Chr(10)
+                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyDesc1 & vbCrLf
                 End If
                 ' yCor is reset to 115 whether or not AGENCY_DESC_1 was printed, so the second
                 ' description and the address lines land at the same heights either way (145, 182
@@ -381,36 +381,36 @@ Namespace ZebraDevelopmentSDK
                 yCor = 115
                 If agencyDesc2.Trim.Length > 0 Then
                     yCor += 30
-                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyDesc2 & Chr(13) & Chr(10)
+                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyDesc2 & vbCrLf
                 End If
                 If agencyAddr1.Trim.Length > 0 Then
                     yCor += 37
-                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyAddr1 & Chr(13) & Chr(10)
+                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyAddr1 & vbCrLf
                 End If
                 If agencyAddr2.Trim.Length > 0 Then
                     yCor += 34
-                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyAddr2 & Chr(13) & Chr(10)
+                    configLabel += "T 5 0 0 " & yCor.ToString & " " & agencyAddr2 & vbCrLf
                 End If
                 '*************************************************
                 ' LINE
                 yCor += 26
-                configLabel += "LEFT" & Chr(13) & Chr(10)
-                configLabel += "IL 22 " & yCor.ToString & " 446 " & yCor.ToString & " 17" + Chr(13) + Chr(10)
+                configLabel += "LEFT" & vbCrLf
+                configLabel += "IL 22 " & yCor.ToString & " 446 " & yCor.ToString & " 17" + vbCrLf
 
                 '*************************************************
                 'Citation #
                 yCor += 38
-                configLabel += "CENTER" & Chr(13) & Chr(10)
-                configLabel += "T 7 1 0 " & yCor.ToString & " Citation # " & CitationInfo.CurrentCitationNbr.ToString & Chr(13) & Chr(10)
+                configLabel += "CENTER" & vbCrLf
+                configLabel += "T 7 1 0 " & yCor.ToString & " Citation # " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
                 '*************************************************
                 ' Issuing individual info
-                configLabel += "LEFT" & Chr(13) & Chr(10)
+                configLabel += "LEFT" & vbCrLf
                 yCor += 60
-                configLabel += "ML 25" & Chr(13) & Chr(10)
-                configLabel += "T 7 0 39 " & yCor.ToString & Chr(13) & Chr(10)
-                configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & Chr(13) & Chr(10)
-                configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & Chr(13) & Chr(10)
-                configLabel += CitationInfo.LoginFullName.ToString & Chr(13) & Chr(10)
+                configLabel += "ML 25" & vbCrLf
+                configLabel += "T 7 0 39 " & yCor.ToString & vbCrLf
+                configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & vbCrLf
+                configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & vbCrLf
+                configLabel += CitationInfo.LoginFullName.ToString & vbCrLf
                 '*************************************************
                 ' Location
                 yCor += 75
@@ -420,21 +420,21 @@ Namespace ZebraDevelopmentSDK
                 ' so anything beyond is dropped.
                 If CitationInfo.LocationDesc.ToString.Length > 20 Then
                     yCor += 50
-                    configLabel += ("Location: " & Mid(CitationInfo.LocationDesc.ToString, 1, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" "))) & " -" & Chr(13) & Chr(10)
-                    configLabel += "          " & Mid(CitationInfo.LocationDesc.ToString, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 20) & Chr(13) & Chr(10)
+                    configLabel += ("Location: " & Mid(CitationInfo.LocationDesc.ToString, 1, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" "))) & " -" & vbCrLf
+                    configLabel += "          " & Mid(CitationInfo.LocationDesc.ToString, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 20) & vbCrLf
                 Else
                     yCor += 25
-                    configLabel += ("Location: " & CitationInfo.LocationDesc.ToString) & Chr(13) & Chr(10)
+                    configLabel += ("Location: " & CitationInfo.LocationDesc.ToString) & vbCrLf
                 End If
                 ' Same split rule as the location, breaking within the first 18 characters and
                 ' keeping at most 20 on the continuation line.
                 If CitationInfo.LocationMeterNbr.ToString.Length > 18 Then
                     yCor += 50
-                    configLabel += ("Meter/Spot: " & Mid(CitationInfo.LocationMeterNbr.ToString, 1, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" "))) & " -" & Chr(13) & Chr(10)
-                    configLabel += "            " & Mid(CitationInfo.LocationMeterNbr.ToString, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" ") + 1, 20) & Chr(13) & Chr(10)
+                    configLabel += ("Meter/Spot: " & Mid(CitationInfo.LocationMeterNbr.ToString, 1, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" "))) & " -" & vbCrLf
+                    configLabel += "            " & Mid(CitationInfo.LocationMeterNbr.ToString, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" ") + 1, 20) & vbCrLf
                 Else
                     yCor += 25
-                    configLabel += ("Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString) & Chr(13) & Chr(10)
+                    configLabel += ("Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString) & vbCrLf
                 End If
                 If NotesAgency(2).Equals("COMMENTS") Then
                     ' Comments break within the first 25 characters and keep at most 30 on the
@@ -442,100 +442,100 @@ Namespace ZebraDevelopmentSDK
                     ' yCor only reserves room for the following sections.
                     If CitationInfo.LocationCommentsDesc.ToString.Length > 25 Then
                         yCor += 65
-                        configLabel += ("Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" "))) & " -" & Chr(13) & Chr(10)
-                        configLabel += Mid(CitationInfo.LocationCommentsDesc.ToString, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 30) & Chr(13) & Chr(10)
+                        configLabel += ("Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" "))) & " -" & vbCrLf
+                        configLabel += Mid(CitationInfo.LocationCommentsDesc.ToString, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 30) & vbCrLf
                     Else
                         yCor += 40
-                        configLabel += ("Comment: " & CitationInfo.LocationCommentsDesc.ToString) & Chr(13) & Chr(10)
+                        configLabel += ("Comment: " & CitationInfo.LocationCommentsDesc.ToString) & vbCrLf
                     End If
                 End If
-                configLabel += "ENDML" & Chr(13) & Chr(10)
+                configLabel += "ENDML" & vbCrLf
                 '*************************************************
                 ' Violation
                 If CitationInfo.ViolationDesc.ToString.Length > 25 Then
-                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ")) & " -" & Chr(13) & Chr(10)
+                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ")) & " -" & vbCrLf
                     yCor += 45
-                    configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationDesc.ToString, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 35) & Chr(13) & Chr(10)
+                    configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationDesc.ToString, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 35) & vbCrLf
                     yCor += 45
                 Else
-                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30) & Chr(13) & Chr(10)
+                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30) & vbCrLf
                     yCor += 45
                 End If
-                configLabel += "T 7 1 39 " & yCor.ToString & " Fine Amount: $" & CitationInfo.ViolationFee.ToString & Chr(13) & Chr(10)
+                configLabel += "T 7 1 39 " & yCor.ToString & " Fine Amount: $" & CitationInfo.ViolationFee.ToString & vbCrLf
                 yCor += 45
                 If CitationInfo.ViolationFeeDesc.ToString.Length > 0 Then
                     ' Fee notes longer than 30 characters break at the last space within 30. The
                     ' closing parenthesis goes on the continuation line, which is capped at 30
                     ' characters.
                     If CitationInfo.ViolationFeeDesc.ToString.Length > 30 Then
-                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & Mid(CitationInfo.ViolationFeeDesc.ToString, 1, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ")) & " -" & Chr(13) & Chr(10)
+                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & Mid(CitationInfo.ViolationFeeDesc.ToString, 1, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ")) & " -" & vbCrLf
                         yCor += 45
-                        configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationFeeDesc.ToString, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ") + 1, 30) & ")" & Chr(13) & Chr(10)
+                        configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationFeeDesc.ToString, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ") + 1, 30) & ")" & vbCrLf
                         yCor += 45
                     Else
-                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & CitationInfo.ViolationFeeDesc.ToString & ")" & Chr(13) & Chr(10)
+                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & CitationInfo.ViolationFeeDesc.ToString & ")" & vbCrLf
                         yCor += 45
                     End If
                 End If
                 '*************************************************
                 ' TEST
                 If NotesAgency(0).Equals("TEST TICKET") Then
-                    configLabel += "CENTER" & Chr(13) & Chr(10)
-                    configLabel += "T 7 0 0 " & yCor.ToString & " TEST CITATION... PLEASE VOID..." & Chr(13) & Chr(10)
+                    configLabel += "CENTER" & vbCrLf
+                    configLabel += "T 7 0 0 " & yCor.ToString & " TEST CITATION... PLEASE VOID..." & vbCrLf
                     yCor += 15
                 End If
-                configLabel += "T 0 2 2 " & yCor.ToString & " -------------------------------------------------------" & Chr(13) & Chr(10)
+                configLabel += "T 0 2 2 " & yCor.ToString & " -------------------------------------------------------" & vbCrLf
                 '*************************************************
                 ' Vehicle Information
                 yCor += 20
-                configLabel += "CENTER" & Chr(13) & Chr(10)
-                configLabel += "T 7 0 0 " & yCor.ToString & " Vehicle Information" & Chr(13) & Chr(10)
+                configLabel += "CENTER" & vbCrLf
+                configLabel += "T 7 0 0 " & yCor.ToString & " Vehicle Information" & vbCrLf
                 yCor += 20
-                configLabel += "LEFT" & Chr(13) & Chr(10)
-                configLabel += "T 0 2 1 " & yCor.ToString & " -------------------------------------------------------" & Chr(13) & Chr(10)
+                configLabel += "LEFT" & vbCrLf
+                configLabel += "T 0 2 1 " & yCor.ToString & " -------------------------------------------------------" & vbCrLf
                 yCor += 20
-                configLabel += "ML 25" & Chr(13) & Chr(10)
-                configLabel += "T 7 0 39 " & yCor.ToString & Chr(13) & Chr(10)
+                configLabel += "ML 25" & vbCrLf
+                configLabel += "T 7 0 39 " & yCor.ToString & vbCrLf
                 yCor += 20
-                configLabel += "Plate: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & Chr(13) & Chr(10)
+                configLabel += "Plate: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & vbCrLf
                 yCor += 20
-                configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & Chr(13) & Chr(10)
+                configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & vbCrLf
                 yCor += 20
-                configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & Chr(13) & Chr(10)
+                configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & vbCrLf
                 yCor += 20
-                configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & Chr(13) & Chr(10)
+                configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & vbCrLf
                 yCor += 20
-                configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & Chr(13) & Chr(10)
+                configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & vbCrLf
                 '*************************************************
                 ' BARCODE
                 yCor += 40
-                configLabel += "ENDML" & Chr(13) & Chr(10)
-                configLabel += "CENTER" & Chr(13) & Chr(10)
-                configLabel += "BARCODE 128 1 1 50 10 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & Chr(13) & Chr(10)
+                configLabel += "ENDML" & vbCrLf
+                configLabel += "CENTER" & vbCrLf
+                configLabel += "BARCODE 128 1 1 50 10 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
                 yCor += 55
-                configLabel += "T 7 0 0 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & Chr(13) & Chr(10)
+                configLabel += "T 7 0 0 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
                 yCor += 30
                 '*************************************************
                 ' Online payment website
                 If payPlatform.Equals("Y") Then
-                    configLabel += "ML 25" & Chr(13) & Chr(10)
-                    configLabel += "T 0 2 0 " & yCor.ToString & Chr(13) & Chr(10)
-                    configLabel += "Online Payment Website: " & Chr(13) & Chr(10)
-                    configLabel += zipUrl & Chr(13) & Chr(10)
-                    configLabel += "ENDML" & Chr(13) & Chr(10)
-                    configLabel += "LEFT" & Chr(13) & Chr(10)
+                    configLabel += "ML 25" & vbCrLf
+                    configLabel += "T 0 2 0 " & yCor.ToString & vbCrLf
+                    configLabel += "Online Payment Website: " & vbCrLf
+                    configLabel += zipUrl & vbCrLf
+                    configLabel += "ENDML" & vbCrLf
+                    configLabel += "LEFT" & vbCrLf
                     yCor += 75
                 End If
                 ' A final 30-dot inverse bar marks the end of the citation. The 70 dots added
                 ' after it become bottom margin in the label height.
-                configLabel += "IL 22 " & yCor.ToString & " 446 " & yCor.ToString & " 30" + Chr(13) + Chr(10)
+                configLabel += "IL 22 " & yCor.ToString & " 446 " & yCor.ToString & " 30" + vbCrLf
                 yCor += 70
                 ' CPCL needs the label height in its first line, so the "! 0 200 200 <height> 1"
                 ' header is put in front only after every section has advanced yCor. With short
                 ' texts, comments off, no fee note, no test banner and no payment site, yCor ends
                 ' at 840, plus 70 gives a height of 910.
-                configLabel = "! 0 200 200 " & yCor.ToString & " 1" & Chr(13) & Chr(10) & configLabel
-                configLabel += "PRINT" + Chr(13) + Chr(10)
+                configLabel = "! 0 200 200 " & yCor.ToString & " 1" & vbCrLf & configLabel
+                configLabel += "PRINT" + vbCrLf
             Catch ex As Exception
                 MsgBox(ex.Message)
                 ' A partial label, without its header line or PRINT, is not sent.
