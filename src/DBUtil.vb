@@ -266,7 +266,7 @@ Public Class DBUtil
                 ' padded to five digits. For example, agency "07", device "H3" and a stored
                 ' counter of 41 give "YY07H300042". PadLeft never truncates, so counters past
                 ' 99999 make the number longer.
-                Return Now.Year.ToString.Substring(2, 2) + oDevice.AGENCY_CD + oDevice.DEVICE_CD.ToString.Trim + oDevice.LAST_TICKET_NBR_SYNC.ToString.PadLeft(5, "0"c)
+                Return Now.Year.ToString.Substring(2, 2) + oDevice.AGENCY_CD + oDevice.DEVICE_CD.Trim + oDevice.LAST_TICKET_NBR_SYNC.ToString.PadLeft(5, "0"c)
             Else
                 Return "***Error***"
             End If
@@ -369,12 +369,12 @@ Public Class DBUtil
                         .CitationDate = CDate(xmlr.ReadElementString("CITATION_DT"))
                         ' Values read into unused locals still have to be read, because each
                         ' read moves the reader past its element.
-                        Dim sDate As String = xmlr.ReadElementString("CITATION_DT_STR").ToString()
-                        Dim sCourt As String = xmlr.ReadElementString("COURT_ID").ToString()
+                        Dim sDate As String = xmlr.ReadElementString("CITATION_DT_STR")
+                        Dim sCourt As String = xmlr.ReadElementString("COURT_ID")
 
-                        .CitationUserID = CInt(xmlr.ReadElementString("USER_ID").ToString())
-                        Dim sUser As String = xmlr.ReadElementString("USERNAME").ToString()
-                        Dim sUserName As String = xmlr.ReadElementString("USER_FULL_NAME").ToString()
+                        .CitationUserID = CInt(xmlr.ReadElementString("USER_ID"))
+                        Dim sUser As String = xmlr.ReadElementString("USERNAME")
+                        Dim sUserName As String = xmlr.ReadElementString("USER_FULL_NAME")
 
                         .ViolationID = CInt(xmlr.ReadElementString("VIOLATION_ID"))
                         .ViolationDesc = xmlr.ReadElementString("VIOLATION_DESC")
@@ -385,44 +385,44 @@ Public Class DBUtil
                         .ViolationFeeDesc = GetFieldValue(GetXmlPath(XML_HH_VIOLATION_TB), "VIOLATION_ID", CStr(.ViolationID), "FEE_DESC")
 
                         .LocationID = CInt(xmlr.ReadElementString("LOCATION_ID"))
-                        .LocationCode = xmlr.ReadElementString("LOCATION_CD").ToString()
-                        .LocationDesc = xmlr.ReadElementString("LOCATION_DESC").ToString()
+                        .LocationCode = xmlr.ReadElementString("LOCATION_CD")
+                        .LocationDesc = xmlr.ReadElementString("LOCATION_DESC")
 
                         .LocationCommentsID = CInt(xmlr.ReadElementString("LOCATION_COMMENTS_ID"))
-                        .LocationCommentsCode = xmlr.ReadElementString("LOCATION_COMMENTS_CD").ToString()
-                        .LocationCommentsDesc = xmlr.ReadElementString("LOCATION_COMMENTS_DESC").ToString()
+                        .LocationCommentsCode = xmlr.ReadElementString("LOCATION_COMMENTS_CD")
+                        .LocationCommentsDesc = xmlr.ReadElementString("LOCATION_COMMENTS_DESC")
 
-                        .LocationMeterNbr = xmlr.ReadElementString("METER_NBR").ToString()
-                        Dim dtChalk As String = xmlr.ReadElementString("CHALK_DT").ToString()
+                        .LocationMeterNbr = xmlr.ReadElementString("METER_NBR")
+                        Dim dtChalk As String = xmlr.ReadElementString("CHALK_DT")
 
-                        .PlateNbr = xmlr.ReadElementString("VEH_PLATE_NBR").ToString()
+                        .PlateNbr = xmlr.ReadElementString("VEH_PLATE_NBR")
                         .PlateStateID = CInt(xmlr.ReadElementString("VEH_STATE_ID"))
-                        .PlateStateCode = xmlr.ReadElementString("VEH_STATE_CD").ToString()
-                        .PlateStateDesc = xmlr.ReadElementString("VEH_STATE_DESC").ToString()
-                        Dim sVIN As String = xmlr.ReadElementString("VEH_VIN_NBR").ToString()
+                        .PlateStateCode = xmlr.ReadElementString("VEH_STATE_CD")
+                        .PlateStateDesc = xmlr.ReadElementString("VEH_STATE_DESC")
+                        Dim sVIN As String = xmlr.ReadElementString("VEH_VIN_NBR")
 
                         .PlateTypeID = CInt(xmlr.ReadElementString("VEH_PLATE_TYPE_ID"))
-                        .PlateTypeCode = xmlr.ReadElementString("VEH_PLATE_TYPE_CD").ToString()
-                        .PlateTypeDesc = xmlr.ReadElementString("VEH_PLATE_TYPE_DESC").ToString()
+                        .PlateTypeCode = xmlr.ReadElementString("VEH_PLATE_TYPE_CD")
+                        .PlateTypeDesc = xmlr.ReadElementString("VEH_PLATE_TYPE_DESC")
 
-                        .ExpDateMonth = xmlr.ReadElementString("VEH_PLATE_EXP_MONTH").ToString()
-                        .ExpDateYear = xmlr.ReadElementString("VEH_PLATE_EXP_YEAR").ToString()
+                        .ExpDateMonth = xmlr.ReadElementString("VEH_PLATE_EXP_MONTH")
+                        .ExpDateYear = xmlr.ReadElementString("VEH_PLATE_EXP_YEAR")
 
                         .VehMakeID = CInt(xmlr.ReadElementString("VEH_MAKE_ID"))
-                        .VehMakeCode = xmlr.ReadElementString("VEH_MAKE_CD").ToString()
-                        .VehMakeDesc = xmlr.ReadElementString("VEH_MAKE_DESC").ToString()
+                        .VehMakeCode = xmlr.ReadElementString("VEH_MAKE_CD")
+                        .VehMakeDesc = xmlr.ReadElementString("VEH_MAKE_DESC")
 
                         .VehModelID = CInt(xmlr.ReadElementString("VEH_MODEL_ID"))
-                        .VehModelCode = xmlr.ReadElementString("VEH_MODEL_CD").ToString()
-                        .VehModelDesc = xmlr.ReadElementString("VEH_MODEL_DESC").ToString()
+                        .VehModelCode = xmlr.ReadElementString("VEH_MODEL_CD")
+                        .VehModelDesc = xmlr.ReadElementString("VEH_MODEL_DESC")
 
                         .VehStyleID = CInt(xmlr.ReadElementString("VEH_STYLE_ID"))
-                        .VehStyleCode = xmlr.ReadElementString("VEH_STYLE_CD").ToString()
-                        .VehStyleDesc = xmlr.ReadElementString("VEH_STYLE_DESC").ToString()
+                        .VehStyleCode = xmlr.ReadElementString("VEH_STYLE_CD")
+                        .VehStyleDesc = xmlr.ReadElementString("VEH_STYLE_DESC")
 
                         .VehColorID = CInt(xmlr.ReadElementString("VEH_COLOR_ID"))
-                        .VehColorCode = xmlr.ReadElementString("VEH_COLOR_CD").ToString()
-                        .VehColorDesc = xmlr.ReadElementString("VEH_COLOR_DESC").ToString()
+                        .VehColorCode = xmlr.ReadElementString("VEH_COLOR_CD")
+                        .VehColorDesc = xmlr.ReadElementString("VEH_COLOR_DESC")
                     End With
                 End If
             Loop

@@ -372,7 +372,7 @@ Public Class MainForm
 
                 txtMeterNbr.Text = CitationInfoValues.LocationMeterNbr
 
-                If CitationInfoValues.LocationCommentsDesc.ToString.Trim.Length > 0 Then
+                If CitationInfoValues.LocationCommentsDesc.Trim.Length > 0 Then
                     txtLocationComments.Text = CitationInfoValues.LocationCommentsDesc
                 Else
                     Try
@@ -955,7 +955,7 @@ Public Class MainForm
     ''' </summary>
     Private Sub mnuItmLogOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmLogOut.Click
         If MsgBox("Are you sure you want to log out?", MsgBoxStyle.YesNo, "Log Out?") = MsgBoxResult.Yes Then
-            If Not CitationInfoValues.PlateNbr.ToString.Trim.Equals("") Then
+            If Not CitationInfoValues.PlateNbr.Trim.Equals("") Then
                 If MsgBox("You are currently writing a citation. Unprinted citation will be lost. Continue Log Out?", MsgBoxStyle.YesNo, "Log Out?") = MsgBoxResult.No Then Exit Sub
             End If
             CitationInfoValues.LoginUserID = 0

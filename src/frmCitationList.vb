@@ -111,7 +111,7 @@ Public Class frmCitationList
         Else
             ' The number is cut back out of the display text, so the "Citation #: " prefix must
             ' stay the same as in LoadCitations.
-            sSelectedCitationNbr = tempItem.ListText.ToString.Replace("Citation #:", "").Trim
+            sSelectedCitationNbr = tempItem.ListText.Replace("Citation #:", "").Trim
             sSelectedCitationPath = DBUtil.GetXmlPath("XMLData\TICKET_" & sSelectedCitationNbr)
 
             ' Read the selected citation and set the menu item text to 'Void' or 'Unvoid' as applicable.
@@ -335,7 +335,7 @@ Public Class frmCitationList
     Private Sub mnuItmNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItmNew.Click
         ' A non-empty CurrentCitationNbr means a citation is in progress. It is cleared only after
         ' the officer confirms. Either way the next form is ValidatePlate.
-        If CitationInfoValues.CurrentCitationNbr.ToString.Trim.Length > 0 Then
+        If CitationInfoValues.CurrentCitationNbr.Trim.Length > 0 Then
             Dim MyMsg As MsgBoxResult
             MyMsg = MsgBox("You have an active citation that has not been saved and printed. " & vbCrLf & "Are you sure you want to clear this citation and start a blank one?", MsgBoxStyle.YesNo, "New Citation?")
             If MyMsg <> MsgBoxResult.Yes Then Exit Sub

@@ -248,7 +248,7 @@ Namespace ZebraDevelopmentSDK
                     End If
 
                     configLabel += "CENTER" + vbCrLf
-                    configLabel += ("T 7 1 0 280 Citation # " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
+                    configLabel += ("T 7 1 0 280 Citation # " & CitationInfo.CurrentCitationNbr) & vbCrLf
                     configLabel += "LEFT" & vbCrLf
                     ' The lines up to ENDML print as one multi-line block, 25 dots apart, starting
                     ' at the position given in the next T command.
@@ -256,15 +256,15 @@ Namespace ZebraDevelopmentSDK
                     configLabel += "T 7 0 39 340" & vbCrLf
                     configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & vbCrLf
                     configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & vbCrLf
-                    configLabel += CitationInfo.LoginFullName.ToString & vbCrLf
-                    configLabel += "Loc: " & CitationInfo.LocationDesc.ToString & vbCrLf
-                    configLabel += "Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString & vbCrLf
-                    If NotesAgency(2).Equals("COMMENTS") Then configLabel += "Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25) & vbCrLf
+                    configLabel += CitationInfo.LoginFullName & vbCrLf
+                    configLabel += "Loc: " & CitationInfo.LocationDesc & vbCrLf
+                    configLabel += "Meter/Spot: " & CitationInfo.LocationMeterNbr & vbCrLf
+                    If NotesAgency(2).Equals("COMMENTS") Then configLabel += "Comment: " & Mid(CitationInfo.LocationCommentsDesc, 1, 25) & vbCrLf
                     configLabel += "ENDML" & vbCrLf
-                    configLabel += ("T 7 1 39 515 Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30)) & vbCrLf
+                    configLabel += ("T 7 1 39 515 Viol: " & Mid(CitationInfo.ViolationDesc, 1, 30)) & vbCrLf
                     configLabel += ("T 7 1 39 560 Fine Amount: $" & CitationInfo.ViolationFee.ToString) & vbCrLf
-                    If CitationInfo.ViolationFeeDesc.ToString.Length > 0 Then
-                        configLabel += ("T 7 1 39 605 (" & CitationInfo.ViolationFeeDesc.ToString & ")") & vbCrLf
+                    If CitationInfo.ViolationFeeDesc.Length > 0 Then
+                        configLabel += ("T 7 1 39 605 (" & CitationInfo.ViolationFeeDesc & ")") & vbCrLf
                     End If
 
                     If NotesAgency(0).Equals("TEST TICKET") Then
@@ -281,18 +281,18 @@ Namespace ZebraDevelopmentSDK
 
                     configLabel += "ML 25" & vbCrLf
                     configLabel += "T 7 0 39 725" & vbCrLf
-                    configLabel += "Plate Info: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & vbCrLf
-                    configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & vbCrLf
-                    configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & vbCrLf
-                    configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & vbCrLf
-                    configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & vbCrLf
+                    configLabel += "Plate Info: " & CitationInfo.PlateStateCode & " " & CitationInfo.PlateNbr & " " & CitationInfo.PlateTypeCode & vbCrLf
+                    configLabel += "Make: " & CitationInfo.VehMakeDesc & " " & vbCrLf
+                    configLabel += "Model: " & CitationInfo.VehModelDesc & " " & vbCrLf
+                    configLabel += "Style: " & CitationInfo.VehStyleDesc & vbCrLf
+                    configLabel += "Color: " & CitationInfo.VehColorDesc & vbCrLf
                     configLabel += "ENDML" & vbCrLf
 
                     configLabel += "CENTER" & vbCrLf
                     ' Code 128 barcode with narrow bar 1, ratio 1 and height 50, at x 10, y 865.
                     ' The number printed under it at 920 must stay clear of the bars.
-                    configLabel += ("BARCODE 128 1 1 50 10 865 " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
-                    configLabel += ("T 7 0 0 920 " & CitationInfo.CurrentCitationNbr.ToString) & vbCrLf
+                    configLabel += ("BARCODE 128 1 1 50 10 865 " & CitationInfo.CurrentCitationNbr) & vbCrLf
+                    configLabel += ("T 7 0 0 920 " & CitationInfo.CurrentCitationNbr) & vbCrLf
 
                     If payPlatform.Equals("Y") Then
                         configLabel += "ML 25" & vbCrLf
@@ -401,7 +401,7 @@ Namespace ZebraDevelopmentSDK
                 'Citation #
                 yCor += 38
                 configLabel += "CENTER" & vbCrLf
-                configLabel += "T 7 1 0 " & yCor.ToString & " Citation # " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
+                configLabel += "T 7 1 0 " & yCor.ToString & " Citation # " & CitationInfo.CurrentCitationNbr & vbCrLf
                 '*************************************************
                 ' Issuing individual info
                 configLabel += "LEFT" & vbCrLf
@@ -410,7 +410,7 @@ Namespace ZebraDevelopmentSDK
                 configLabel += "T 7 0 39 " & yCor.ToString & vbCrLf
                 configLabel += "Issue Date: " & CitationInfo.CitationDate.ToShortDateString & vbCrLf
                 configLabel += "Issue Time: " & CitationInfo.CitationDate.ToShortTimeString & vbCrLf
-                configLabel += CitationInfo.LoginFullName.ToString & vbCrLf
+                configLabel += CitationInfo.LoginFullName & vbCrLf
                 '*************************************************
                 ' Location
                 yCor += 75
@@ -418,62 +418,62 @@ Namespace ZebraDevelopmentSDK
                 ' " -" marking the break. For "123 MAIN STREET NORTH SIDE", the first line is "123
                 ' MAIN STREET -". The second starts at that space and keeps at most 20 characters,
                 ' so anything beyond is dropped.
-                If CitationInfo.LocationDesc.ToString.Length > 20 Then
+                If CitationInfo.LocationDesc.Length > 20 Then
                     yCor += 50
-                    configLabel += ("Location: " & Mid(CitationInfo.LocationDesc.ToString, 1, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" "))) & " -" & vbCrLf
-                    configLabel += "          " & Mid(CitationInfo.LocationDesc.ToString, Mid(CitationInfo.LocationDesc.ToString, 1, 20).LastIndexOf(" ") + 1, 20) & vbCrLf
+                    configLabel += ("Location: " & Mid(CitationInfo.LocationDesc, 1, Mid(CitationInfo.LocationDesc, 1, 20).LastIndexOf(" "))) & " -" & vbCrLf
+                    configLabel += "          " & Mid(CitationInfo.LocationDesc, Mid(CitationInfo.LocationDesc, 1, 20).LastIndexOf(" ") + 1, 20) & vbCrLf
                 Else
                     yCor += 25
-                    configLabel += ("Location: " & CitationInfo.LocationDesc.ToString) & vbCrLf
+                    configLabel += ("Location: " & CitationInfo.LocationDesc) & vbCrLf
                 End If
                 ' Same split rule as the location, breaking within the first 18 characters and
                 ' keeping at most 20 on the continuation line.
-                If CitationInfo.LocationMeterNbr.ToString.Length > 18 Then
+                If CitationInfo.LocationMeterNbr.Length > 18 Then
                     yCor += 50
-                    configLabel += ("Meter/Spot: " & Mid(CitationInfo.LocationMeterNbr.ToString, 1, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" "))) & " -" & vbCrLf
-                    configLabel += "            " & Mid(CitationInfo.LocationMeterNbr.ToString, Mid(CitationInfo.LocationMeterNbr.ToString, 1, 18).LastIndexOf(" ") + 1, 20) & vbCrLf
+                    configLabel += ("Meter/Spot: " & Mid(CitationInfo.LocationMeterNbr, 1, Mid(CitationInfo.LocationMeterNbr, 1, 18).LastIndexOf(" "))) & " -" & vbCrLf
+                    configLabel += "            " & Mid(CitationInfo.LocationMeterNbr, Mid(CitationInfo.LocationMeterNbr, 1, 18).LastIndexOf(" ") + 1, 20) & vbCrLf
                 Else
                     yCor += 25
-                    configLabel += ("Meter/Spot: " & CitationInfo.LocationMeterNbr.ToString) & vbCrLf
+                    configLabel += ("Meter/Spot: " & CitationInfo.LocationMeterNbr) & vbCrLf
                 End If
                 If NotesAgency(2).Equals("COMMENTS") Then
                     ' Comments break within the first 25 characters and keep at most 30 on the
                     ' continuation line. Inside the ML block, the printer places lines itself, and
                     ' yCor only reserves room for the following sections.
-                    If CitationInfo.LocationCommentsDesc.ToString.Length > 25 Then
+                    If CitationInfo.LocationCommentsDesc.Length > 25 Then
                         yCor += 65
-                        configLabel += ("Comment: " & Mid(CitationInfo.LocationCommentsDesc.ToString, 1, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" "))) & " -" & vbCrLf
-                        configLabel += Mid(CitationInfo.LocationCommentsDesc.ToString, Mid(CitationInfo.LocationCommentsDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 30) & vbCrLf
+                        configLabel += ("Comment: " & Mid(CitationInfo.LocationCommentsDesc, 1, Mid(CitationInfo.LocationCommentsDesc, 1, 25).LastIndexOf(" "))) & " -" & vbCrLf
+                        configLabel += Mid(CitationInfo.LocationCommentsDesc, Mid(CitationInfo.LocationCommentsDesc, 1, 25).LastIndexOf(" ") + 1, 30) & vbCrLf
                     Else
                         yCor += 40
-                        configLabel += ("Comment: " & CitationInfo.LocationCommentsDesc.ToString) & vbCrLf
+                        configLabel += ("Comment: " & CitationInfo.LocationCommentsDesc) & vbCrLf
                     End If
                 End If
                 configLabel += "ENDML" & vbCrLf
                 '*************************************************
                 ' Violation
-                If CitationInfo.ViolationDesc.ToString.Length > 25 Then
-                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ")) & " -" & vbCrLf
+                If CitationInfo.ViolationDesc.Length > 25 Then
+                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc, 1, Mid(CitationInfo.ViolationDesc, 1, 25).LastIndexOf(" ")) & " -" & vbCrLf
                     yCor += 45
-                    configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationDesc.ToString, Mid(CitationInfo.ViolationDesc.ToString, 1, 25).LastIndexOf(" ") + 1, 35) & vbCrLf
+                    configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationDesc, Mid(CitationInfo.ViolationDesc, 1, 25).LastIndexOf(" ") + 1, 35) & vbCrLf
                     yCor += 45
                 Else
-                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc.ToString, 1, 30) & vbCrLf
+                    configLabel += "T 7 1 39 " & yCor.ToString & " Viol: " & Mid(CitationInfo.ViolationDesc, 1, 30) & vbCrLf
                     yCor += 45
                 End If
                 configLabel += "T 7 1 39 " & yCor.ToString & " Fine Amount: $" & CitationInfo.ViolationFee.ToString & vbCrLf
                 yCor += 45
-                If CitationInfo.ViolationFeeDesc.ToString.Length > 0 Then
+                If CitationInfo.ViolationFeeDesc.Length > 0 Then
                     ' Fee notes longer than 30 characters break at the last space within 30. The
                     ' closing parenthesis goes on the continuation line, which is capped at 30
                     ' characters.
-                    If CitationInfo.ViolationFeeDesc.ToString.Length > 30 Then
-                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & Mid(CitationInfo.ViolationFeeDesc.ToString, 1, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ")) & " -" & vbCrLf
+                    If CitationInfo.ViolationFeeDesc.Length > 30 Then
+                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & Mid(CitationInfo.ViolationFeeDesc, 1, Mid(CitationInfo.ViolationFeeDesc, 1, 30).LastIndexOf(" ")) & " -" & vbCrLf
                         yCor += 45
-                        configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationFeeDesc.ToString, Mid(CitationInfo.ViolationFeeDesc.ToString, 1, 30).LastIndexOf(" ") + 1, 30) & ")" & vbCrLf
+                        configLabel += "T 7 1 39 " & yCor.ToString & "" & Mid(CitationInfo.ViolationFeeDesc, Mid(CitationInfo.ViolationFeeDesc, 1, 30).LastIndexOf(" ") + 1, 30) & ")" & vbCrLf
                         yCor += 45
                     Else
-                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & CitationInfo.ViolationFeeDesc.ToString & ")" & vbCrLf
+                        configLabel += "T 7 1 39 " & yCor.ToString & " (" & CitationInfo.ViolationFeeDesc & ")" & vbCrLf
                         yCor += 45
                     End If
                 End If
@@ -497,23 +497,23 @@ Namespace ZebraDevelopmentSDK
                 configLabel += "ML 25" & vbCrLf
                 configLabel += "T 7 0 39 " & yCor.ToString & vbCrLf
                 yCor += 20
-                configLabel += "Plate: " & CitationInfo.PlateStateCode.ToString & " " & CitationInfo.PlateNbr.ToString & " " & CitationInfo.PlateTypeCode.ToString & vbCrLf
+                configLabel += "Plate: " & CitationInfo.PlateStateCode & " " & CitationInfo.PlateNbr & " " & CitationInfo.PlateTypeCode & vbCrLf
                 yCor += 20
-                configLabel += "Make: " & CitationInfo.VehMakeDesc.ToString & " " & vbCrLf
+                configLabel += "Make: " & CitationInfo.VehMakeDesc & " " & vbCrLf
                 yCor += 20
-                configLabel += "Model: " & CitationInfo.VehModelDesc.ToString & " " & vbCrLf
+                configLabel += "Model: " & CitationInfo.VehModelDesc & " " & vbCrLf
                 yCor += 20
-                configLabel += "Style: " & CitationInfo.VehStyleDesc.ToString & vbCrLf
+                configLabel += "Style: " & CitationInfo.VehStyleDesc & vbCrLf
                 yCor += 20
-                configLabel += "Color: " & CitationInfo.VehColorDesc.ToString & vbCrLf
+                configLabel += "Color: " & CitationInfo.VehColorDesc & vbCrLf
                 '*************************************************
                 ' BARCODE
                 yCor += 40
                 configLabel += "ENDML" & vbCrLf
                 configLabel += "CENTER" & vbCrLf
-                configLabel += "BARCODE 128 1 1 50 10 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
+                configLabel += "BARCODE 128 1 1 50 10 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr & vbCrLf
                 yCor += 55
-                configLabel += "T 7 0 0 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr.ToString & vbCrLf
+                configLabel += "T 7 0 0 " & yCor.ToString & " " & CitationInfo.CurrentCitationNbr & vbCrLf
                 yCor += 30
                 '*************************************************
                 ' Online payment website
