@@ -353,8 +353,6 @@ Public Class DBUtil
             xmlr.Read()   ' Can skip this line if you don't want to test for the XML header.
             xmlr.Read()
 
-            Dim flgfirst As Boolean = False
-
             ' Start looping through the children of the root node.
             Do While (xmlr.Read())
                 ' Once on AGENCY_CD, every following ReadElementString must find its element
@@ -367,14 +365,14 @@ Public Class DBUtil
 
                         ' CDate parses with the device's current culture.
                         .CitationDate = CDate(xmlr.ReadElementString("CITATION_DT"))
-                        ' Values read into unused locals still have to be read, because each
-                        ' read moves the reader past its element.
-                        Dim sDate As String = xmlr.ReadElementString("CITATION_DT_STR")
-                        Dim sCourt As String = xmlr.ReadElementString("COURT_ID")
+                        ' Elements the session has no field for still have to be read, because
+                        ' each read moves the reader past its element.
+                        xmlr.ReadElementString("CITATION_DT_STR")
+                        xmlr.ReadElementString("COURT_ID")
 
                         .CitationUserID = CInt(xmlr.ReadElementString("USER_ID"))
-                        Dim sUser As String = xmlr.ReadElementString("USERNAME")
-                        Dim sUserName As String = xmlr.ReadElementString("USER_FULL_NAME")
+                        xmlr.ReadElementString("USERNAME")
+                        xmlr.ReadElementString("USER_FULL_NAME")
 
                         .ViolationID = CInt(xmlr.ReadElementString("VIOLATION_ID"))
                         .ViolationDesc = xmlr.ReadElementString("VIOLATION_DESC")
@@ -393,13 +391,13 @@ Public Class DBUtil
                         .LocationCommentsDesc = xmlr.ReadElementString("LOCATION_COMMENTS_DESC")
 
                         .LocationMeterNbr = xmlr.ReadElementString("METER_NBR")
-                        Dim dtChalk As String = xmlr.ReadElementString("CHALK_DT")
+                        xmlr.ReadElementString("CHALK_DT")
 
                         .PlateNbr = xmlr.ReadElementString("VEH_PLATE_NBR")
                         .PlateStateID = CInt(xmlr.ReadElementString("VEH_STATE_ID"))
                         .PlateStateCode = xmlr.ReadElementString("VEH_STATE_CD")
                         .PlateStateDesc = xmlr.ReadElementString("VEH_STATE_DESC")
-                        Dim sVIN As String = xmlr.ReadElementString("VEH_VIN_NBR")
+                        xmlr.ReadElementString("VEH_VIN_NBR")
 
                         .PlateTypeID = CInt(xmlr.ReadElementString("VEH_PLATE_TYPE_ID"))
                         .PlateTypeCode = xmlr.ReadElementString("VEH_PLATE_TYPE_CD")

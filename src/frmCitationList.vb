@@ -284,8 +284,6 @@ Public Class frmCitationList
         ' Any answer but Yes leaves the file unchanged.
         If MyMsg <> MsgBoxResult.Yes Then Exit Sub
 
-        Dim currTime As DateTime = Now()
-
         Dim voidResult As String = SaveCitation()
 
         ' An empty result means saved. The list is then reloaded so the void row and count show
@@ -305,9 +303,8 @@ Public Class frmCitationList
             Exit Sub
         End If
 
-        Dim CitationInfoValuesPrint As SessionVariables = SessionVariables.GetSingleton
         Dim bError As String = ""
-        bError = DBUtil.LoadCitationInMemory(CitationInfoValuesPrint, sSelectedCitationNbr)
+        bError = DBUtil.LoadCitationInMemory(CitationInfoValues, sSelectedCitationNbr)
 
         If bError.StartsWith("Error") Then
             MsgBox("Error loading citation. - " & bError, MsgBoxStyle.Critical, "Error")
@@ -315,9 +312,9 @@ Public Class frmCitationList
         End If
 
         ' Calling and redirect names both point back here, so printing returns to this list.
-        CitationInfoValuesPrint.CallingFormName = "CitationList"
-        CitationInfoValuesPrint.RedirectToFormName = "CitationList"
-        CitationInfoValuesPrint.FormNameToShow = "PrintCitation"
+        CitationInfoValues.CallingFormName = "CitationList"
+        CitationInfoValues.RedirectToFormName = "CitationList"
+        CitationInfoValues.FormNameToShow = "PrintCitation"
         Me.Close()
     End Sub
 

@@ -23,55 +23,46 @@ Public Class frmOptionsScreen
     ''' loading continues with the rest.
     ''' </summary>
     Private Sub frmOptionsScreen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Xmlpath As String
         Dim objUserPref As UserPref
         Dim sError As String
 
-        Xmlpath = "XMLData\STATE_CODE"
-        sError = DBUtil.BindDropdown(Xmlpath, ddPlateState, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\STATE_CODE", ddPlateState, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        Xmlpath = "XMLData\PLATE_TYPE"
-        sError = DBUtil.BindDropdown(Xmlpath, ddPlateType, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\PLATE_TYPE", ddPlateType, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
         BindStaticDropdown(ddYear, "YEAR")
 
-        Xmlpath = "XMLData\VEHICLE_STYLE"
-        sError = DBUtil.BindDropdown(Xmlpath, ddStyle, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\VEHICLE_STYLE", ddStyle, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        Xmlpath = "XMLData\HH_VIOLATION_TB"
-        sError = DBUtil.BindDropdown(Xmlpath, ddViolation, "VIOLATION_ID", "VIOLATION_DESC")
+        sError = DBUtil.BindDropdown("XMLData\HH_VIOLATION_TB", ddViolation, "VIOLATION_ID", "VIOLATION_DESC")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        Xmlpath = "XMLData\PARKING_LOCATION"
-        sError = DBUtil.BindDropdown(Xmlpath, ddLocation, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\PARKING_LOCATION", ddLocation, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        Xmlpath = "XMLData\GENERAL_NOTES"
-        sError = DBUtil.BindDropdown(Xmlpath, ddComment, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\GENERAL_NOTES", ddComment, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        Xmlpath = "XMLData\ZEBRA_PRINTER"
-        sError = DBUtil.BindDropdown(Xmlpath, ddPrinter, "CODE_ID", "DESCRIPTION")
+        sError = DBUtil.BindDropdown("XMLData\ZEBRA_PRINTER", ddPrinter, "CODE_ID", "DESCRIPTION")
         If sError.Length > 0 Then
             MsgBox(sError, MsgBoxStyle.Critical)
         End If
 
-        objUserPref = New UserPref
         ' An ID of 0 or less, or an empty year, means no default was saved, so that list keeps its
         ' initial state. Any exception here is dropped, and the fields after the failing one stay
         ' unset.

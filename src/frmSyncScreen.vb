@@ -74,12 +74,9 @@ Public Class frmSyncScreen
         ' agency is used and the citation upload is skipped.
         If File.Exists(HH_DEVICE_XML_FNAME) Then
             Dim handheldService As New HandheldWebService.Service
-            Dim udLookupData As New HandheldWebService.LookupInfo
-            Dim dLookupData As New HandheldWebService.LookupInfo
             Dim validDevice As HandheldWebService.LookupInfo
 
             Try
-                validDevice = New HandheldWebService.LookupInfo
                 validDevice = handheldService.ValidateDevice(LoginValues.AgencyCode, strDeviceId, LoginValues.LoginUserName, _
                     LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
 
@@ -123,12 +120,9 @@ Public Class frmSyncScreen
         Else
 
             Dim handheldService As New HandheldWebService.Service
-            Dim udLookupData As New HandheldWebService.LookupInfo
-            Dim dLookupData As New HandheldWebService.LookupInfo
             Dim validDevice As HandheldWebService.LookupInfo
 
             Try
-                validDevice = New HandheldWebService.LookupInfo
                 validDevice = handheldService.ValidateDevice(ddAgency.SelectedValue.ToString, strDeviceId, LoginValues.LoginUserName, _
                     LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
 
@@ -192,7 +186,6 @@ Public Class frmSyncScreen
             strNewRowId = strNewRowId.Replace("\Program Files\RALTANOR_Mobile\XMLData\", "").Replace("TICKET_", "").Replace(".xml", "")
 
             Dim handheldService As New HandheldWebService.Service
-            uploadTickets = New HandheldWebService.LookupInfo
 
             Dim MyDoc As New System.Xml.XmlDocument
             Try
@@ -275,8 +268,6 @@ Public Class frmSyncScreen
         End If
 
         Dim handheldService As New HandheldWebService.Service
-        syncInfo = New HandheldWebService.LookupInfo
-        dLookupData = New HandheldWebService.LookupInfo
 
         ' Download server to device info
 

@@ -200,8 +200,7 @@ Namespace ZebraDevelopmentSDK
                         ' This fallback never assigns NotesAgency, so it keeps its three-blank
                         ' default and the header branch is not taken. GetAgencyInfo fields are
                         ' indexed 0 to 9. Index 4, ADDRESS_LINE_2, is not printed.
-                        Dim tmpAgency As String = GetAgencyInfo()
-                        Dim arrAgency() As String = tmpAgency.Split("~"c)
+                        Dim arrAgency() As String = GetAgencyInfo().Split("~"c)
                         agencyNm = arrAgency(0)
                         agencyDesc1 = arrAgency(1)
                         agencyDesc2 = arrAgency(2)
@@ -346,8 +345,7 @@ Namespace ZebraDevelopmentSDK
                 payPlatform = dsData.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
                 zipUrl = dsData.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
             Catch ex As Exception
-                Dim tmpAgency As String = GetAgencyInfo()
-                Dim arrAgency() As String = tmpAgency.Split("~"c)
+                Dim arrAgency() As String = GetAgencyInfo().Split("~"c)
                 agencyNm = arrAgency(0)
                 agencyDesc1 = arrAgency(1)
                 agencyDesc2 = arrAgency(2)
@@ -560,17 +558,12 @@ Namespace ZebraDevelopmentSDK
                 Dim agencyCity As String = ""
                 Dim agencyState As String = ""
                 Dim agencyZip As String = ""
-                Dim tagName As String = ""
                 Dim agencyPayPlat As String = ""
                 Dim agencyZipUrl As String = ""
-                Dim ROWIDAttr As String
-                Dim bFoundAgency As Boolean
                 reader = New System.Xml.XmlTextReader(XMLFilePath)
                 reader.WhitespaceHandling = System.Xml.WhitespaceHandling.None
                 reader.Read()
                 reader.Read()
-                ROWIDAttr = reader.GetAttribute("ROW_ID")
-                bFoundAgency = False
 
                 Do While (reader.EOF = False)
                     reader.Read()
@@ -586,13 +579,13 @@ Namespace ZebraDevelopmentSDK
                             agencyCity = reader.ReadElementString("CITY_NM")
                             agencyState = reader.ReadElementString("STATE_CD")
                             agencyZip = reader.ReadElementString("ZIP_CD")
-                            tagName = reader.ReadElementString("PHONE_NBR")
-                            tagName = reader.ReadElementString("COURT_ID")
-                            tagName = reader.ReadElementString("NOTES1")
-                            tagName = reader.ReadElementString("NOTES2")
-                            tagName = reader.ReadElementString("CREATED_BY")
-                            tagName = reader.ReadElementString("CREATED_DT")
-                            tagName = reader.ReadElementString("ACTIVE_IND")
+                            reader.ReadElementString("PHONE_NBR")
+                            reader.ReadElementString("COURT_ID")
+                            reader.ReadElementString("NOTES1")
+                            reader.ReadElementString("NOTES2")
+                            reader.ReadElementString("CREATED_BY")
+                            reader.ReadElementString("CREATED_DT")
+                            reader.ReadElementString("ACTIVE_IND")
                             agencyPayPlat = reader.ReadElementString("USE_PAYMENT_SYSTEM_IND")
                             agencyZipUrl = reader.ReadElementString("PAYMENT_URL_TXT")
                         End If
@@ -603,8 +596,7 @@ Namespace ZebraDevelopmentSDK
 
                 ' This field order is what callers index into after splitting on "~". Any "~"
                 ' inside a value shifts every later index.
-                Dim strAgency As String = agencyNm & "~" & agencyDesc1 & "~" & agencyDesc2 & "~" & agencyAddr1 & "~" & agencyAddr2 & "~" & agencyCity & "~" & agencyState & "~" & agencyZip & "~" & agencyPayPlat & "~" & agencyZipUrl
-                Return strAgency
+                Return agencyNm & "~" & agencyDesc1 & "~" & agencyDesc2 & "~" & agencyAddr1 & "~" & agencyAddr2 & "~" & agencyCity & "~" & agencyState & "~" & agencyZip & "~" & agencyPayPlat & "~" & agencyZipUrl
             Catch ex As Exception
                 Me.lblErrorMsg.Text = ex.Message
             Finally
