@@ -1,10 +1,10 @@
 Public Class DeviceId
 
     Private Declare Function GetDeviceUniqueID Lib "coredll.dll" Alias "GetDeviceUniqueID" (<Runtime.InteropServices.In(), Runtime.InteropServices.Out()> _
-                                    ByVal appdata() As Byte, ByVal cbApplictionData As Int32, _
+                                    ByVal appdata() As Byte, ByVal cbApplicationData As Int32, _
                                     ByVal dwDeviceIDVersion As Int32, _
                                     <Runtime.InteropServices.In(), Runtime.InteropServices.Out()> _
-                                    ByVal deviceIDOuput() As Byte, _
+                                    ByVal deviceIDOutput() As Byte, _
                                     ByRef pcbDeviceIDOutput As UInt32) As Int32
 
     ''' <summary>

@@ -177,11 +177,11 @@ Public Class LookupData
                 Dim serializer As New XmlSerializer(GetType(LookupData))
 
                 ' Create an instance of the LookupData class
-                Dim GetLookupData As New LookupData()
+                Dim oLookupData As New LookupData()
 
                 ' we serialize the class by passing in the
                 '  Filestream and the LookupData instance
-                serializer.Serialize(sw, GetLookupData)
+                serializer.Serialize(sw, oLookupData)
 
             End Using
         End If

@@ -101,9 +101,9 @@ Public Class SyncMonitor
         End If
 
         ' FileMode.Create truncates, so the saved object fully replaces whatever the file held.
-        Using _FileStream2 As New FileStream(SyncMonitor.XML_FILENAME, FileMode.Create)
-            Dim _XmlSerializer2 As New XmlSerializer(GetType(LookupData))
-            _XmlSerializer2.Serialize(_FileStream2, _LookupData)
+        Using _FileStream As New FileStream(SyncMonitor.XML_FILENAME, FileMode.Create)
+            Dim _XmlSerializer As New XmlSerializer(GetType(LookupData))
+            _XmlSerializer.Serialize(_FileStream, _LookupData)
             ' This is always True when reached, because a failed write surfaces as an exception.
             ' The Using block still closes the stream before the value is returned.
             Return True

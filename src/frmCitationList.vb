@@ -251,12 +251,12 @@ Public Class frmCitationList
         End If
 
         ' Load the citation. 
-        Dim bError As String = ""
-        bError = DBUtil.LoadCitationInMemory(CitationInfoValues, sSelectedCitationNbr)
+        Dim sResult As String = ""
+        sResult = DBUtil.LoadCitationInMemory(CitationInfoValues, sSelectedCitationNbr)
 
         ' DBUtil signals failure with text starting "Error", not with an exception.
-        If bError.StartsWith("Error") Then
-            MsgBox("Error loading citation. - " & bError, MsgBoxStyle.Critical, "Error")
+        If sResult.StartsWith("Error") Then
+            MsgBox("Error loading citation. - " & sResult, MsgBoxStyle.Critical, "Error")
             Exit Sub
         End If
 
@@ -303,11 +303,11 @@ Public Class frmCitationList
             Exit Sub
         End If
 
-        Dim bError As String = ""
-        bError = DBUtil.LoadCitationInMemory(CitationInfoValues, sSelectedCitationNbr)
+        Dim sResult As String = ""
+        sResult = DBUtil.LoadCitationInMemory(CitationInfoValues, sSelectedCitationNbr)
 
-        If bError.StartsWith("Error") Then
-            MsgBox("Error loading citation. - " & bError, MsgBoxStyle.Critical, "Error")
+        If sResult.StartsWith("Error") Then
+            MsgBox("Error loading citation. - " & sResult, MsgBoxStyle.Critical, "Error")
             Exit Sub
         End If
 

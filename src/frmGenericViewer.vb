@@ -48,7 +48,7 @@ Public Class frmGenericViewer
         End If
     End Sub
 
-    Private Sub btnPrev7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
+    Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         GenericInfoValues.FormNameToShow = GenericInfoValues.CallingFormName
         Me.Close()
     End Sub

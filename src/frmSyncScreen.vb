@@ -178,18 +178,18 @@ Public Class frmSyncScreen
         System.Windows.Forms.Application.DoEvents()
 
         counter = 0
-        For Each File As String In files
+        For Each strFile As String In files
             ' Strips the folder prefix, "TICKET_" and ".xml" to leave the row ID for progress
             ' messages, with a separate folder prefix removed on each of the two lines. For
             ' example, "...\XMLData\TICKET_123.xml" gives "123".
-            strNewRowId = File.Replace("\Program Files\RALTANOR Handheld\XMLData\", "").Replace("TICKET_", "").Replace(".xml", "")
+            strNewRowId = strFile.Replace("\Program Files\RALTANOR Handheld\XMLData\", "").Replace("TICKET_", "").Replace(".xml", "")
             strNewRowId = strNewRowId.Replace("\Program Files\RALTANOR_Mobile\XMLData\", "").Replace("TICKET_", "").Replace(".xml", "")
 
             Dim handheldService As New HandheldWebService.Service
 
             Dim MyDoc As New System.Xml.XmlDocument
             Try
-                MyDoc.Load(File)
+                MyDoc.Load(strFile)
                 ' The whole document is sent as one string.
                 uploadTickets = handheldService.UploadTicket(LoginValues.AgencyCode, strDeviceId, MyDoc.OuterXml, LoginValues.LoginUserName, _
                     LoginValues.LoginPassword, LoginValues.HandheldUniqueDeviceID)
@@ -206,7 +206,7 @@ Public Class frmSyncScreen
                 lblProgress.Text = "Uploading Citations... Please wait... "
 
                 lstProgress.Items.Add("Citation " & strNewRowId & " uploaded .")
-                System.IO.File.Delete(File)
+                System.IO.File.Delete(strFile)
             Else
                 ' Duplicate detection depends on this exact text appearing in the server's error
                 ' message.
@@ -214,11 +214,11 @@ Public Class frmSyncScreen
                     ' Renaming to DUP_ or ERR_ takes the file out of the TICKET_* pattern, so it
                     ' is not sent again on the next sync. File.Copy does not overwrite, so an
                     ' existing target of the same name throws.
-                    System.IO.File.Copy(File, File.Replace("TICKET_", "DUP_TICKET_"))
-                    System.IO.File.Delete(File)
+                    System.IO.File.Copy(strFile, strFile.Replace("TICKET_", "DUP_TICKET_"))
+                    System.IO.File.Delete(strFile)
                 Else
-                    System.IO.File.Copy(File, File.Replace("TICKET_", "ERR_TICKET_"))
-                    System.IO.File.Delete(File)
+                    System.IO.File.Copy(strFile, strFile.Replace("TICKET_", "ERR_TICKET_"))
+                    System.IO.File.Delete(strFile)
                 End If
                 lstProgress.Items.Add(uploadTickets.ErrorMsg & ":::" & strNewRowId & " " & uploadTickets.SuccessInd)
             End If
@@ -234,7 +234,7 @@ Public Class frmSyncScreen
 
 #End Region
 
-#Region "Downoad Lookup tables"
+#Region "Download Lookup tables"
 
     ''' <summary>
     ''' Asks the server which tables changed since the last sync date, downloads each of them, then,

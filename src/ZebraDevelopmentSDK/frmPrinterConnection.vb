@@ -87,8 +87,8 @@ Namespace ZebraDevelopmentSDK
 
 			If printer IsNot Nothing Then
                 Try
-                    Dim printerLanguage__1 As PrinterLanguage = printer.GetPrinterControlLanguage()
-                    Dim configLabel As Byte() = getConfigLabel(printerLanguage__1)
+                    Dim printerLanguage As PrinterLanguage = printer.GetPrinterControlLanguage()
+                    Dim configLabel As Byte() = getConfigLabel(printerLanguage)
 
                     getConnection.Write(configLabel)
                     Me.updateGuiFromWorkerThread("Sending Data To Printer", Color.CornflowerBlue)
@@ -164,15 +164,15 @@ Namespace ZebraDevelopmentSDK
         ''' A ZPL printer gets a fixed label with no citation data. Any other language than ZPL or
         ''' CPCL gets zero bytes, and any exception shows a message and returns a single space.
         ''' </summary>
-        Private Function getConfigLabel(ByVal printerLanguage__1 As PrinterLanguage) As Byte()
+        Private Function getConfigLabel(ByVal printerLanguage As PrinterLanguage) As Byte()
             Try
                 Dim configLabel As String = ""
-                If printerLanguage__1 = PrinterLanguage.ZPL Then
+                If printerLanguage = PrinterLanguage.ZPL Then
                     configLabel = "^XA" + "^FO17,16^GB379,371,8^FS" + _
                     "^FT65,255^A0N,135,134^FDCLEMIS HANDHELD^FS" + _
                     "^XZ"
-                ElseIf printerLanguage__1 = PrinterLanguage.CPCL Then
-                    Dim dsCitatn As New DataSet
+                ElseIf printerLanguage = PrinterLanguage.CPCL Then
+                    Dim dsAgency As New DataSet
                     Dim agencyNm As String = ""
                     Dim agencyDesc1 As String = ""
                     Dim agencyDesc2 As String = ""
@@ -180,22 +180,22 @@ Namespace ZebraDevelopmentSDK
                     Dim agencyAddr2 As String = ""
                     Dim NotesAgency() As String = {" ", " ", " "}
                     Dim payPlatform As String = ""
-                    Dim zipUrl As String = ""
+                    Dim paymentUrl As String = ""
                     Try
-                        dsCitatn.ReadXml(DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB"))
-                        agencyNm = dsCitatn.Tables(0).Rows(0).Item("AGENCY_NAME").ToString
-                        agencyDesc1 = dsCitatn.Tables(0).Rows(0).Item("AGENCY_DESC_1").ToString
-                        agencyDesc2 = dsCitatn.Tables(0).Rows(0).Item("AGENCY_DESC_2").ToString
-                        agencyAddr1 = dsCitatn.Tables(0).Rows(0).Item("ADDRESS_LINE_1").ToString
-                        agencyAddr2 = dsCitatn.Tables(0).Rows(0).Item("CITY_NM").ToString & ", " & dsCitatn.Tables(0).Rows(0).Item("STATE_CD").ToString & " " & dsCitatn.Tables(0).Rows(0).Item("ZIP_CD").ToString
+                        dsAgency.ReadXml(DBUtil.GetXmlPath("XMLData\HH_AGENCY_TB"))
+                        agencyNm = dsAgency.Tables(0).Rows(0).Item("AGENCY_NAME").ToString
+                        agencyDesc1 = dsAgency.Tables(0).Rows(0).Item("AGENCY_DESC_1").ToString
+                        agencyDesc2 = dsAgency.Tables(0).Rows(0).Item("AGENCY_DESC_2").ToString
+                        agencyAddr1 = dsAgency.Tables(0).Rows(0).Item("ADDRESS_LINE_1").ToString
+                        agencyAddr2 = dsAgency.Tables(0).Rows(0).Item("CITY_NM").ToString & ", " & dsAgency.Tables(0).Rows(0).Item("STATE_CD").ToString & " " & dsAgency.Tables(0).Rows(0).Item("ZIP_CD").ToString
                         ' NOTES3 holds "~"-separated flags. Position 0 is "TEST TICKET", 1 is
                         ' "WITH HEADER" and 2 is "COMMENTS". Only the whole string is trimmed and
                         ' upper-cased, so "test ticket~with header~comments" matches, but spaces
                         ' around a "~" make that flag fail to match. Two "~" are appended, so a
                         ' flag left out reads as empty.
-                        NotesAgency = (dsCitatn.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper & "~~").Split("~"c)
-                        payPlatform = dsCitatn.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
-                        zipUrl = dsCitatn.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
+                        NotesAgency = (dsAgency.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper & "~~").Split("~"c)
+                        payPlatform = dsAgency.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
+                        paymentUrl = dsAgency.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
                     Catch ex As Exception
                         ' This fallback never assigns NotesAgency, so it keeps its three-blank
                         ' default and the header branch is not taken. GetAgencyInfo fields are
@@ -207,14 +207,14 @@ Namespace ZebraDevelopmentSDK
                         agencyAddr1 = arrAgency(3)
                         agencyAddr2 = arrAgency(5) & ", " & arrAgency(6) & " " & arrAgency(7)
                         payPlatform = arrAgency(8)
-                        zipUrl = arrAgency(9)
+                        paymentUrl = arrAgency(9)
                     End Try
 
                     ' With a header, the layout is built by PrintTicket, which positions each line
                     ' from the data actually present. configLabel is still "" here, and
                     ' PrintTicket appends to it by reference.
                     If NotesAgency(1).Equals("WITH HEADER") Then
-                        PrintTicket(configLabel, dsCitatn)
+                        PrintTicket(configLabel, dsAgency)
                         Return System.Text.Encoding.Default.GetBytes(configLabel)
                     End If
 
@@ -297,7 +297,7 @@ Namespace ZebraDevelopmentSDK
                         configLabel += "ML 25" & vbCrLf
                         configLabel += "T 0 2 0 950" & vbCrLf
                         configLabel += "Online Payment Website: " & vbCrLf
-                        configLabel += zipUrl & vbCrLf
+                        configLabel += paymentUrl & vbCrLf
                         configLabel += "ENDML" & vbCrLf
                         configLabel += "LEFT" & vbCrLf
                     End If
@@ -332,7 +332,7 @@ Namespace ZebraDevelopmentSDK
             Dim agencyAddr2 As String = ""
             Dim NotesAgency() As String = {" ", " ", " "}
             Dim payPlatform As String = ""
-            Dim zipUrl As String = ""
+            Dim paymentUrl As String = ""
 
 
             Try
@@ -343,7 +343,7 @@ Namespace ZebraDevelopmentSDK
                 agencyAddr2 = dsData.Tables(0).Rows(0).Item("CITY_NM").ToString & ", " & dsData.Tables(0).Rows(0).Item("STATE_CD").ToString & " " & dsData.Tables(0).Rows(0).Item("ZIP_CD").ToString
                 NotesAgency = (dsData.Tables(0).Rows(0).Item("NOTES3").ToString.Trim.ToUpper & "~~").Split("~"c)
                 payPlatform = dsData.Tables(0).Rows(0).Item("USE_PAYMENT_SYSTEM_IND").ToString.Trim.ToUpper
-                zipUrl = dsData.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
+                paymentUrl = dsData.Tables(0).Rows(0).Item("PAYMENT_URL_TXT").ToString.Trim
             Catch ex As Exception
                 Dim arrAgency() As String = GetAgencyInfo().Split("~"c)
                 agencyNm = arrAgency(0)
@@ -352,7 +352,7 @@ Namespace ZebraDevelopmentSDK
                 agencyAddr1 = arrAgency(3)
                 agencyAddr2 = arrAgency(5) & ", " & arrAgency(6) & " " & arrAgency(7)
                 payPlatform = arrAgency(8)
-                zipUrl = arrAgency(9)
+                paymentUrl = arrAgency(9)
             End Try
 
             Try
@@ -519,7 +519,7 @@ Namespace ZebraDevelopmentSDK
                     configLabel += "ML 25" & vbCrLf
                     configLabel += "T 0 2 0 " & yCor.ToString & vbCrLf
                     configLabel += "Online Payment Website: " & vbCrLf
-                    configLabel += zipUrl & vbCrLf
+                    configLabel += paymentUrl & vbCrLf
                     configLabel += "ENDML" & vbCrLf
                     configLabel += "LEFT" & vbCrLf
                     yCor += 75
@@ -559,7 +559,7 @@ Namespace ZebraDevelopmentSDK
                 Dim agencyState As String = ""
                 Dim agencyZip As String = ""
                 Dim agencyPayPlat As String = ""
-                Dim agencyZipUrl As String = ""
+                Dim agencyPaymentUrl As String = ""
                 reader = New System.Xml.XmlTextReader(XMLFilePath)
                 reader.WhitespaceHandling = System.Xml.WhitespaceHandling.None
                 reader.Read()
@@ -587,7 +587,7 @@ Namespace ZebraDevelopmentSDK
                             reader.ReadElementString("CREATED_DT")
                             reader.ReadElementString("ACTIVE_IND")
                             agencyPayPlat = reader.ReadElementString("USE_PAYMENT_SYSTEM_IND")
-                            agencyZipUrl = reader.ReadElementString("PAYMENT_URL_TXT")
+                            agencyPaymentUrl = reader.ReadElementString("PAYMENT_URL_TXT")
                         End If
                     End If
                 Loop
@@ -596,7 +596,7 @@ Namespace ZebraDevelopmentSDK
 
                 ' This field order is what callers index into after splitting on "~". Any "~"
                 ' inside a value shifts every later index.
-                Return agencyNm & "~" & agencyDesc1 & "~" & agencyDesc2 & "~" & agencyAddr1 & "~" & agencyAddr2 & "~" & agencyCity & "~" & agencyState & "~" & agencyZip & "~" & agencyPayPlat & "~" & agencyZipUrl
+                Return agencyNm & "~" & agencyDesc1 & "~" & agencyDesc2 & "~" & agencyAddr1 & "~" & agencyAddr2 & "~" & agencyCity & "~" & agencyState & "~" & agencyZip & "~" & agencyPayPlat & "~" & agencyPaymentUrl
             Catch ex As Exception
                 Me.lblErrorMsg.Text = ex.Message
             Finally
