@@ -261,9 +261,11 @@ Public Class frmCitationList
         End If
 
         ' The owner check runs only after the load call, on the citation's user ID compared with
-        ' the logged-in user. Only the author gets through to editing.
+        ' the logged-in user. Only the author gets through to editing; a refused citation is
+        ' cleared from memory so the next new citation starts blank.
         If CitationInfoValues.CitationUserID <> CitationInfoValues.LoginUserID Then
             MsgBox("Citation: " & sSelectedCitationNbr & " was written by a different user.", MsgBoxStyle.Exclamation, "Cannot Update")
+            DBUtil.ClearCitationInMemory(CitationInfoValues)
             Exit Sub
         End If
 

@@ -28,6 +28,7 @@ Public Class CitationListTests
                 Run(frmList, "mnuItmEdit_Click")
                 Assert.Equal({"Cannot Update: Citation: " & sFirst & " was written by a different user."}, user.Messages)
                 Assert.True(frmList.Visible)
+                Assert.Equal("", session.CurrentCitationNbr)
 
                 session.LoginUserID = 11
                 PickCitation(frmList, sSecond)
